@@ -1,0 +1,21 @@
+''' <summary>
+''' Carries one value of each kind for the form's event delegates. colColor stays Color.Empty when
+''' omitted.
+''' </summary>
+Class MyGenericEventArgs : Inherits EventArgs
+
+    Friend Sub New(ByVal bBooleanArg As Boolean, ByVal iIntegerArg As Integer, ByVal dDoubleArg As Double, ByVal sStringArg As String, Optional ByVal colColor As Color = Nothing)
+        Me.bBooleanArg = bBooleanArg
+        Me.iIntegerArg = iIntegerArg
+        Me.dDoubleArg = dDoubleArg
+        Me.sStringArg = sStringArg
+        Me.colColor = colColor
+    End Sub
+
+
+    Public ReadOnly bBooleanArg As Boolean
+    Public ReadOnly iIntegerArg As Integer
+    Public ReadOnly dDoubleArg As Double
+    Public ReadOnly sStringArg As String
+    Public ReadOnly colColor As Color
+End Class

@@ -1,0 +1,52 @@
+Partial Class frm_FGEditor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btn_CalculateCompleteWaveform As Button
+    Friend WithEvents cbo_FGMaximumIntervalLengthInMilliSeconds As ComboBox
+    Friend WithEvents cbo_FGOutputFrequency As ComboBox
+    Friend WithEvents lbl_FGMaxIntervalLengthInMilliSeconds As Label
+    Friend WithEvents lbl_FGOutputFrequencyOfTheFG As Label
+    Friend WithEvents tc_WaveformSegments As TabControl
+    Friend WithEvents btn_AddTabPage As Button
+    Friend WithEvents btn_RemoveTabPage As Button
+    Friend WithEvents btn_MoveTabPageLeft As Button
+    Friend WithEvents btn_MoveTabPageRight As Button
+    Friend WithEvents lbl_MaximumPolynomialTimeDurationInSeconds_Result As Label
+    Friend WithEvents lbl_MaximumPolynomialTimeDurationInSeconds As Label
+    Friend WithEvents lbl_Debug_Result1 As Label
+    Friend WithEvents lbl_ResolutionFGOutput_Rect As Label
+    Friend WithEvents lbl_ResolutionFGOutput_Headline As Label
+    Friend WithEvents ms_MenuStrip As MenuStrip
+    Friend WithEvents mnu_FileSaveXFGEFile As ToolStripMenuItem
+    Friend WithEvents mnu_FileSaveAsXFGEFile As ToolStripMenuItem
+    Friend WithEvents ss_StatusStrip As StatusStrip
+    Friend WithEvents lbl_CurrentlyOpenedXFGEFile As ToolStripStatusLabel
+    Friend WithEvents lbl_Debug As Label
+    Friend WithEvents lbl_Settings_Rect As Label
+    Friend WithEvents lbl_Settings_Headline As Label
+    Friend WithEvents ts_FileMenuSeparator1 As ToolStripSeparator
+    Friend WithEvents mnu_FileCloseFGEditor As ToolStripMenuItem
+    Friend WithEvents GenerateMenuStripItem As ToolStripMenuItem
+    Friend WithEvents mnu_GenPARFileFromPOLFile As ToolStripMenuItem
+    Friend WithEvents mnu_GenPOLFile As ToolStripMenuItem
+    Friend WithEvents mnu_GenHEXFileFromPARFile As ToolStripMenuItem
+    Friend WithEvents tsb_FileOpenXFGEFile As ToolStripButton
+    Friend WithEvents tsb_FileSaveXFGEFile As ToolStripButton
+    Friend WithEvents tsb_FileSaveAsXFGEFile As ToolStripButton
+    Friend WithEvents tsb_GenPOLFile As ToolStripButton
+    Friend WithEvents tsb_GenPARFileFromPOLFIle As ToolStripButton
+    Friend WithEvents tsb_GenHEXFileFromPARFile As ToolStripButton
+    Friend WithEvents tt_ToolTip As ToolTip
+    Friend WithEvents tsb_GenHEXFileDirect As ToolStripButton
+    Friend WithEvents ts_GenerateMenuSeparator1 As ToolStripSeparator
+    Friend WithEvents mnu_GenHEXFileDirect As ToolStripMenuItem
+    Friend WithEvents ts_Separator2 As ToolStripSeparator
+    Friend WithEvents lbl_Inductance_Rect As Label
+    Friend WithEvents lbl_Inductance_Headline As Label
+    Friend WithEvents btn_Open_L As Button
+    Friend WithEvents btn_Save_L As Button
+    Friend WithEvents I As DataGridViewTextBoxColumn
+    Friend WithEvents L As DataGridViewTextBoxColumn
+    Friend WithEvents dgv_L As DataGridView
+    Friend WithEvents tbo_kdd As TextBox
+End Class
