@@ -2,9 +2,9 @@
 ''' Carries one value of each kind for the form's event delegates. colColor stays Color.Empty when
 ''' omitted.
 ''' </summary>
-Class MyGenericEventArgs : Inherits EventArgs
+Public Class MyGenericEventArgs : Inherits EventArgs
 
-    Friend Sub New(ByVal bBooleanArg As Boolean, ByVal iIntegerArg As Integer, ByVal dDoubleArg As Double, ByVal sStringArg As String, Optional ByVal colColor As Color = Nothing)
+    Friend Sub New(ByVal bBooleanArg As Boolean, Optional ByVal iIntegerArg As Integer = 0, Optional ByVal dDoubleArg As Double = 0.0, Optional ByVal sStringArg As String = "", Optional ByVal colColor As Color = Nothing)
         Me.bBooleanArg = bBooleanArg
         Me.iIntegerArg = iIntegerArg
         Me.dDoubleArg = dDoubleArg

@@ -45,6 +45,8 @@ Partial Public Class uc_FGEditor
     ''' </summary>
     Friend Shared cColorBackChanged As Color = System.Drawing.Color.LightSalmon
 
+    Public Delegate Sub evt_UserChangedControlSettingsEventHandler(sender As Object, e As MyGenericEventArgs)
+    Public Delegate Sub evt_GetImportantDataFromMainFormEventHandler(sender As Object, e As EventArgs)
     Public Event evt_UserChangedControlSettings As evt_UserChangedControlSettingsEventHandler
     Public Event evt_GetImportantDataFromMainForm As evt_GetImportantDataFromMainFormEventHandler
     ''' <summary>

@@ -13,8 +13,8 @@ Partial Public Class frm_FGEditor
 #Region "Forms handling"
 
 
-    Friend Delegate Sub evt_frmFGEditor_CurrentXnYn_To_uc_FGEditorEventHandler(sender As Object, e As MyGenericEventArgs)
-    Friend Delegate Sub evt_frmFGEditor_StepWidth_To_uc_FGEditorEventHandler(sender As Object, e As MyGenericEventArgs)
+    Public Delegate Sub evt_frmFGEditor_CurrentXnYn_To_uc_FGEditorEventHandler(sender As Object, e As MyGenericEventArgs)
+    Public Delegate Sub evt_frmFGEditor_StepWidth_To_uc_FGEditorEventHandler(sender As Object, e As MyGenericEventArgs)
 
     ''' <summary>
     ''' Returns False without writing or starting anything when the converter path is empty or any

@@ -68,16 +68,16 @@ Partial Public Class uc_FGEditor
         For Each cc As Control In Me.Controls
 
             If TypeOf cc Is TextBox And Not cc.Name Is "TextBox1" Then
-                AddHandler CType(cc, TextBox).TextChanged, AddressOf handler
+                AddHandler CType(cc, TextBox).TextChanged, handler
             End If
 
             ' These excluded controls do not mark the tab as modified.
             If TypeOf cc Is ComboBox AndAlso Not cc.Name Is "cbo_Upolynominal" And Not cc.Name Is "cbo_Ipolynominal" Then
-                AddHandler CType(cc, ComboBox).SelectedIndexChanged, AddressOf handler
+                AddHandler CType(cc, ComboBox).SelectedIndexChanged, handler
             End If
 
             If TypeOf cc Is CheckBox AndAlso Not cc.Name Is "chk_StayWithinTheGrid" And Not cc.Name Is "chk_LDeterminationInTheMiddle" Then
-                AddHandler CType(cc, CheckBox).CheckedChanged, AddressOf handler
+                AddHandler CType(cc, CheckBox).CheckedChanged, handler
             End If
 
         Next
@@ -92,15 +92,15 @@ Partial Public Class uc_FGEditor
         For Each cc As Control In Me.Controls
 
             If TypeOf cc Is TextBox Then
-                RemoveHandler CType(cc, TextBox).TextChanged, AddressOf handler
+                RemoveHandler CType(cc, TextBox).TextChanged, handler
             End If
 
             If TypeOf cc Is ComboBox AndAlso Not cc.Name Is "cbo_Upolynominal" And Not cc.Name Is "cbo_Ipolynominal" Then
-                RemoveHandler CType(cc, ComboBox).SelectedIndexChanged, AddressOf handler
+                RemoveHandler CType(cc, ComboBox).SelectedIndexChanged, handler
             End If
 
             If TypeOf cc Is CheckBox Then
-                RemoveHandler CType(cc, CheckBox).CheckedChanged, AddressOf handler
+                RemoveHandler CType(cc, CheckBox).CheckedChanged, handler
             End If
 
         Next
