@@ -205,7 +205,7 @@ Partial Public Class frm_FGEditor
             Dim tb As uc_FGEditor = tc_WaveformSegments.SelectedTab.Controls.OfType(Of uc_FGEditor).Single()
 
             'Check if this is in changed-State and can be saved !
-            If lstTabPages(k).Name.IndexOf("*") >= 0 Then
+            If tc_WaveformSegments.TabPages(k).Text.IndexOf("*") >= 0 Then
                 Dim msgIcon As ShowMessage.ShowMsgImage
                 Dim msg As String = "The content of this TabPage has been changed and not yet saved." &
                                   ControlChars.Cr &
