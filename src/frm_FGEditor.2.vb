@@ -12,6 +12,7 @@ Partial Public Class frm_FGEditor
 #Region "frm_Settings"
     Private Sub evt_frmSettings_To_frmFGEditor_ActivateMoreConversionOptions(ByVal sender As Object, ByVal e As MyGenericEventArgs) Handles frm_Settings_evts.evt_frmSettings_To_frmFGEditor_ActivateMoreConversionOptions
         ActivateOrDeactivateMoreConversionOptions(e.bBooleanArg)
+        bActivateMoreConversionOptions = e.bBooleanArg
     End Sub
     Private Sub evt_frmSettings_To_frmFGEditor_LDeterminationInTheMiddle(ByVal sender As Object, ByVal e As MyGenericEventArgs) Handles frm_Settings_evts.evt_frmSettings_To_frmFGEditor_LDeterminationInTheMiddle
         bLDeterminationInTheMiddle = e.bBooleanArg

@@ -94,6 +94,23 @@ Friend Module Helpers
         Return CType(parent.Controls.Find(sName, True).Single(), T)
     End Function
 
+    ''' <summary>
+    ''' Answers the next file dialogs with these paths, in order: types the path into the dialog's
+    ''' file name box and presses its Save / Open button.
+    ''' </summary>
+    Friend Sub AnswerFileDialogs(ParamArray sPaths As String())
+        Dim queue As New Queue(Of String)(sPaths)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               Dim dlg As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "DialogForm")
+                               If dlg Is Nothing Then Return
+                               dlg.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = queue.Dequeue()
+                               dlg.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                               If queue.Count = 0 Then t.Stop()
+                           End Sub
+        t.Start()
+    End Sub
+
     Friend Function TempDir() As String
         Dim s As String = Path.Combine(Path.GetTempPath(), "fge_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(s)

@@ -12,7 +12,7 @@ Public Class StartTests
             Assert.Equal("0,1", f.tbo_R.Text)
             Assert.Equal({"PCA", "Settings (U)", "Inductance (L)", "Resolution"}, f.tc_Settings.TabPages.Cast(Of TabPage).Select(Function(p) p.Text.TrimStart("*"c)).ToArray())
             Assert.Equal({"&File", "&Generate", "&Help"}, f.ms_MenuStrip.Items.Cast(Of ToolStripItem).Select(Function(i) i.Text).ToArray())
-            Assert.False(f.mnu_GenPOLFile.Visible)
+            Assert.False(f.mnu_GenPOLFile.Available)
         Finally
             CloseForm(f)
         End Try
