@@ -386,7 +386,7 @@ Partial Public Class frm_FGEditor
     ByVal pcTo As String _
   ) As String
 
-    Const g_comm_cSegment1 As String = "\"
+    Dim g_comm_cSegment1 As String = System.IO.Path.DirectorySeparatorChar
 
     'get the directories of both paths (from and output)
     Dim strFromDir As String = pcFrom

@@ -46,6 +46,8 @@ Public Class frm_ILPolynomial
                 dtLocal = value.Copy
                 lstPoints.Clear()
                 For Each row As DataRow In value.Rows
+                    ' A line with an empty cell, such as the one "Add line above" inserts, is left out.
+                    If IsDBNull(row.Item(0)) OrElse IsDBNull(row.Item(1)) Then Continue For
                     Dim pointF As New PointF
                     pointF.X = Convert.ToSingle(row.Item(0))
                     pointF.Y = Convert.ToSingle(row.Item(1))
@@ -193,8 +195,8 @@ Public Class frm_ILPolynomial
         Dim bReturnValue As Boolean
         If dtLocal.Rows.Count > 0 Then
             'Retrieve the minimum and maximum x,y-value from datatable so that a chart scaling can be set up more userfriendly
-            Dim foundRows = From r In dtLocal.AsEnumerable
-            ' Field(Of Double) requires both columns to hold Double values. Min and max are
+            Dim foundRows = From r In dtLocal.AsEnumerable Where Not r.IsNull(0) AndAlso Not r.IsNull(1)
+            ' Lines with an empty cell are left out, as in pdt. Min and max are
             ' rounded to 3 decimals to match the "0.000" axis labels.
             Dim MinValuesInColumn1 As Double = Math.Round(Convert.ToSingle(foundRows.Min(Function(r) r.Field(Of Double)(dtLocal.Columns.Item(0)))), 3)
             Dim MaxValuesInColumn1 As Double = Math.Round(Convert.ToSingle(foundRows.Max(Function(r) r.Field(Of Double)(dtLocal.Columns.Item(0)))), 3)

@@ -79,10 +79,12 @@ Public Class FileTests
     <Fact>
     Public Sub Xfge_SaveAsAndOpen_RebuildPagesValuesAndTheTableReference()
         Dim sDir As String = TempDir()
-        Dim sXfge As String = Path.Combine(sDir, "wave.xfge")
+        Dim sXfge As String = Path.Combine(sDir, "xfge", "wave.xfge")
+        Directory.CreateDirectory(Path.GetDirectoryName(sXfge))
         Dim f As frm_FGEditor = StartMainForm()
         Try
-            Dim sCsv As String = Path.Combine(sDir, "L.csv")
+            Dim sCsv As String = Path.Combine(sDir, "csv", "L.csv")
+            Directory.CreateDirectory(Path.GetDirectoryName(sCsv))
             File.Copy(WriteLTable(LTable), sCsv)
             AddSegment(f, 4, "0", "5", "0", "0", "0", "0,1")
             AddSegment(f, 6, "5", "0", "1", "100", "10")
@@ -98,7 +100,7 @@ Public Class FileTests
             Assert.DoesNotContain(f.tc_WaveformSegments.TabPages.Cast(Of TabPage), Function(p) p.Text.StartsWith("*"))
             Dim doc As New XmlDocument
             doc.Load(sXfge)
-            Assert.Equal("L.csv", doc.SelectSingleNode("//RatioTableReference/FileNameAndPath").InnerText)
+            Assert.Equal(Path.Combine("..", "csv", "L.csv"), doc.SelectSingleNode("//RatioTableReference/FileNameAndPath").InnerText)
 
             ' A change marks the title; File > Save writes in place.
             f.tbo_R.Text = "0,3"
@@ -142,14 +144,16 @@ Public Class FileTests
         Return CallPrivate(f, "GetRelativePath", sFrom, sTo)
     End Function
 
-    ' The function splits at backslashes: on this machine's paths only the same-folder case and
-    ' the empty path can be checked.
     <Fact>
-    Public Sub GetRelativePath_SameFolderGivesTheFileName_EmptyGivesNothing()
+    Public Sub GetRelativePath_SameFolderSubfolderSiblingFolderOtherRoot()
         Dim f As New frm_FGEditor
-        Assert.Equal("t.csv", GetRelativePathOf(f, Path.Combine(Path.GetTempPath(), "x.xfge"), Path.Combine(Path.GetTempPath(), "t.csv")))
+        Dim sA As String = Path.Combine(Path.GetTempPath(), "A")
+        Dim sXfge As String = Path.Combine(sA, "B", "x.xfge")
+        Assert.Equal("t.csv", GetRelativePathOf(f, sXfge, Path.Combine(sA, "B", "t.csv")))
+        Assert.Equal(Path.Combine("D", "t.csv"), GetRelativePathOf(f, sXfge, Path.Combine(sA, "B", "D", "t.csv")))
+        Assert.Equal(Path.Combine("..", "C", "t.csv"), GetRelativePathOf(f, sXfge, Path.Combine(sA, "C", "t.csv")))
+        Assert.Null(GetRelativePathOf(f, sXfge, Path.Combine("C", "t.csv")))
         Assert.Null(GetRelativePathOf(f, "", "t.csv"))
-        Assert.Null(GetRelativePathOf(f, "x.xfge", Nothing))
         f.Dispose()
     End Sub
 

@@ -7,6 +7,8 @@ Public Class PolynomialTests
         Try
             Dim uc As uc_FGEditor = AddSegment(f, 4, "0", "5", "0", "0", "0", "0,1")
             Assert.True(CallPrivate(f, "Open_CSVFile", WriteLTable(LTable)))
+            ' An empty line in the table is left out.
+            CType(GetPrivate(f, "dtL"), DataTable).Rows.Add()
             f.chk_UsePolynomialInstead.Checked = True
             Dim p As frm_ILPolynomial = GetPrivate(f, "frm_ILPolynomial_evts")
             Assert.True(p.Visible)
