@@ -1,6 +1,9 @@
 ''' <summary>Jobs 11 to 15: .pol, .par and .hex files, the auxiliary tool and Help.</summary>
 Public Class GenerateTests
 
+    ''' <summary>The tool as the build places it, two folders above the test output.</summary>
+    Private Shared ReadOnly sTool As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "Tools", "sig2dig_ExpandedVisualCode.exe")
+
     ''' <summary>Two calculated pages: 5 A flat for 0,1 s, then down to 0 A at 100 A/s.</summary>
     Private Shared Function Calculated() As frm_FGEditor
         Dim f As frm_FGEditor = StartMainForm()
@@ -84,7 +87,7 @@ Public Class GenerateTests
             Dim sDir As String = TempDir()
             Dim sPol As String = Path.Combine(sDir, "wave_I.pol")
             File.WriteAllLines(sPol, {"Lower limit : 0.00000", "Upper limit : 10.00000", "[", "[0.00000,0.10000,5.00000,0.00000,0.00000]", "]"})
-            SetPrivate(f, "sSig2DigFilePathAndName", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "Tools", "sig2dig_ExpandedVisualCode.exe"))
+            SetPrivate(f, "sSig2DigFilePathAndName", sTool)
             AnswerFileDialogs(sPol, Path.Combine(sDir, "wave_I.par"))
             ' Mono cannot shell-execute the batch file; the program reports that itself.
             Assert.Contains("within [ExecuteSig2Dig] could not be executed", Messages(Sub() f.mnu_GenPARFileFromPOLFile.PerformClick()))
@@ -137,7 +140,7 @@ Public Class GenerateTests
 
         f = Calculated()
         Try
-            SetPrivate(f, "sSig2DigFilePathAndName", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "Tools", "sig2dig_ExpandedVisualCode.exe"))
+            SetPrivate(f, "sSig2DigFilePathAndName", sTool)
             Dim sDir As String = TempDir()
             AnswerFileDialogs(Path.Combine(sDir, "wave.par"))
             Dim s As String = Messages(Sub() f.mnu_GenPARFileDirect.PerformClick())
