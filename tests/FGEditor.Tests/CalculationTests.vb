@@ -21,7 +21,8 @@ Public Class CalculationTests
             ' Calculated page by page, as the user does: each start is checked against the previous end.
             For i As Integer = 0 To pages.Length - 1
                 f.tc_WaveformSegments.SelectedIndex = i
-                Assert.Equal("", Messages(Sub() pages(i).btn_CalculateThisWaveformSegment.PerformClick()))
+                Dim uc As uc_FGEditor = pages(i)
+                Assert.Equal("", Messages(Sub() uc.btn_CalculateThisWaveformSegment.PerformClick()))
             Next
             ' End time and current of each piece: roundings of 20 ms, ramps of 80 ms, flat 50 ms.
             Dim ends As Double(,) = {{0.02, 1}, {0.1, 9}, {0.12, 10}, {0.17, 10}, {0.19, 9}, {0.27, 1}, {0.29, 0}}
