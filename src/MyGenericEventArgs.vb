@@ -1,6 +1,6 @@
 ''' <summary>
-''' Carries one value of each kind for the form's event delegates. colColor stays Color.Empty when
-''' omitted.
+''' Carries one value of each kind for the form's event delegates. Only the Boolean is required:
+''' the others stay 0, 0.0, "" and Color.Empty when omitted.
 ''' </summary>
 Public Class MyGenericEventArgs : Inherits EventArgs
 
