@@ -675,7 +675,7 @@ Public Class frm_ZGraphResults
         With zgBoxObj
             .ZOrder = ZOrder.E_BehindCurves
             .IsClippedToChartRect = True
-            .Location.CoordinateFrame = CoordType.XChartFractionY2Scale
+            .Location.CoordinateFrame = CoordType.XScaleYChartFraction
             .Location.X = xMin
             ' A new box takes the checkbox state, so a redraw keeps the highlight on or off as the
             ' user set it.

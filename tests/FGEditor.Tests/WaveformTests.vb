@@ -46,6 +46,10 @@ Public Class WaveformTests
             Assert.Equal(1, z.tc_dgv.SelectedIndex)
             Dim box As BoxObj = pane.GraphObjList.OfType(Of BoxObj).Single()
             Assert.Equal(0.1, box.Location.X, 9)
+            ' The box lies over the segment's time range, 0,1 to 0,15 s.
+            Dim rect As RectangleF = box.Location.TransformRect(pane)
+            Assert.Equal(pane.XAxis.Scale.Transform(0.1), rect.Left, 1)
+            Assert.Equal(pane.XAxis.Scale.Transform(0.15), rect.Right, 1)
             Assert.True(box.IsVisible)
             z.btn_SegmentRight.PerformClick()
             Assert.Equal(0, z.tc_dgv.SelectedIndex)
