@@ -48,6 +48,9 @@ Partial Public Class frm_FGEditor
                 lstTabPages(i).pdt_L = dtL
             End If
 
+            If tplCoefficientsAndExponents IsNot Nothing AndAlso tplCoefficientsAndExponents.Item1.Count > 0 Then
+                lstTabPages(i).plstPolynomialCoefficients = tplCoefficientsAndExponents
+            End If
             ' tbo_kdd feeds pdKffd and tbo_kpp feeds pdKffp. Unparsable text gives 0.
             Double.TryParse(tbo_kdd.Text, lstTabPages(i).pdKffd)
             Double.TryParse(tbo_kpp.Text, lstTabPages(i).pdKffp)

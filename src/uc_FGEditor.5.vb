@@ -379,9 +379,9 @@ Partial Public Class uc_FGEditor
             'li = [a4, a3, a2, a1, a0], 
             'L(i) = a4 * (i^4) + a3 * (i^3) + ... + a0 
             For sng = 0 To tplCoefficientsAndExponents.Item1.Count - 1
-                ' Coefficients run from the highest power down, so index sng carries exponent
-                ' Count - 1 - sng. Example: [2, 0.5, 0.1] at dI = 3 gives 18 + 1.5 + 0.1 = 19.6.
-                Dim dExponent As Double = tplCoefficientsAndExponents.Item1.Count - 1 - sng
+                ' Item2 holds the power of each coefficient. Example: [0.0005, 0.01] with powers
+                ' [2, 0] at dI = 6 gives 0.018 + 0.01 = 0.028.
+                Dim dExponent As Double = tplCoefficientsAndExponents.Item2(sng)
                 Dim dValue As Double = dI ^ dExponent
                 Dim dResult As Double = tplCoefficientsAndExponents.Item1(sng) * dValue
                 dLResultFromPolynomial += dResult

@@ -29,10 +29,10 @@ Public Class PolynomialTests
             Assert.True(uc.pbUsePolynomialInstead)
             Assert.Equal(0.008, uc.DetermineAssociated_L_of_I(5), 9)
 
-            ' A typed formula is verified the same way.
-            Ctl(Of RichTextBox)(p, "rtb_Polynimial").Text = "y = 2x² + 0.5x + 0,1"
+            ' A typed formula is verified the same way; each term keeps its own power.
+            Ctl(Of RichTextBox)(p, "rtb_Polynimial").Text = "y = 0,0005x2 + 0,01"
             Ctl(Of Button)(p, "btn_VerifyCoefficients").PerformClick()
-            Assert.Equal(19.6, uc.DetermineAssociated_L_of_I(3), 9)
+            Assert.Equal(0.028, uc.DetermineAssociated_L_of_I(6), 9)
             p.Close()
             Assert.Null(GetPrivate(f, "frm_ILPolynomial_evts"))
         Finally

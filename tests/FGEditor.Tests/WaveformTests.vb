@@ -64,4 +64,22 @@ Public Class WaveformTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CompleteWaveform_TakesLFromThePolynomialOnAPageAddedLater()
+        Dim f As frm_FGEditor = StartMainForm()
+        Try
+            Assert.True(CallPrivate(f, "Open_CSVFile", WriteLTable(LTable)))
+            f.chk_UsePolynomialInstead.Checked = True
+            Dim p As frm_ILPolynomial = GetPrivate(f, "frm_ILPolynomial_evts")
+            Ctl(Of Button)(p, "btn_CreateTrendlineAndItsPolynomial").PerformClick()
+            AddSegment(f, 4, "0", "2", "0", "0", "0", "0,005")
+            Assert.Equal("", Messages(Sub() f.btn_CalculateCompleteWaveform.PerformClick()))
+            Dim z As frm_ZGraphResults = GetPrivate(f, "frm_ZGraphResults_evts")
+            Assert.Equal(6, z.zgc.GraphPane.CurveList(0).Points.Count)
+            p.Close()
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
 End Class
