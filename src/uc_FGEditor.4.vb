@@ -321,7 +321,7 @@ Partial Public Class uc_FGEditor
                         lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dXB, .dXnEnd = dXC, _
                                                                 .da = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).da, _
                                                                 .db = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).db + 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL, _
-                                                                .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc + 2 * Par_k * dKpp * lstdL_FromOptGrid(i).dL * dt_ZeitIn_sec})
+                                                                .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc + 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL * dt_ZeitIn_sec})
 
                         dXB = dXC 'C bedeutet Start von B
                     Next
@@ -584,7 +584,7 @@ Partial Public Class uc_FGEditor
                         ' falls to zero at the segment end.
                         lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dXB, .dXnEnd = dXC, .da = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).da, _
                                                                 .db = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).db - 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL, _
-                                                                .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc + 2 * Par_k * dKpp * lstdL_FromOptGrid(i).dL * (tRound_InSec - dt_ZeitIn_sec)})
+                                                                .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc + 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL * (tRound_InSec - dt_ZeitIn_sec)})
                         dXB = dXC 'C bedeutet Start von B
                     Next
                 Next
@@ -824,7 +824,7 @@ Partial Public Class uc_FGEditor
                         lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dXB, .dXnEnd = dXC, _
                                     .da = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).da, _
                                     .db = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).db - 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL, _
-                                    .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc - 2 * Par_k * dKpp * lstdL_FromOptGrid(i).dL * dt_ZeitIn_sec})
+                                    .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc - 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL * dt_ZeitIn_sec})
 
                         dXB = dXC 'C bedeutet Start von B
                     Next

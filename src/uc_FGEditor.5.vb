@@ -130,16 +130,16 @@ Partial Public Class uc_FGEditor
                         End If
 
                         ' dTi is the time from the segment start to this piece. c is the current
-                        ' at the piece start for a ramp that begins at
-                        ' dYAFromPreviousWaveformSegment, so each polynomial runs in time measured
-                        ' from its own dXnStart. Example: 10 A start, 100 A/s and dTi = 0.02 s
-                        ' give c = 8 A.
+                        ' at the piece start for a ramp that begins at the upper limit on the
+                        ' first page and at dYAFromPreviousWaveformSegment on later ones, so each
+                        ' polynomial runs in time measured from its own dXnStart. Example: 10 A
+                        ' start, 100 A/s and dTi = 0.02 s give c = 8 A.
                         Dim dTi As Double = dxStart - dXnFromPreviousWaveformSegment
                         lstdIx.Add(New strct_lstOfEntries With {.dXnStart = dxStart,
                                                                 .dXnEnd = dxEnd2,
                                                                 .da = 0.0,
                                                                 .db = -dDIDt,
-                                                                .dc = dYAFromPreviousWaveformSegment - (dTi * dDIDt)})
+                                                                .dc = If(GetParentTabPageIndex() = 0, dB, dYAFromPreviousWaveformSegment) - (dTi * dDIDt)})
 
                         ' L is constant within one L row, so -Kdd*L*di/dt stays a plain constant
                         ' in c. This is why the rows are split where L changes.

@@ -110,6 +110,42 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
+    Public Sub VoltagePieces_WithKppUnlikeKdd_StartAtTheirRowsVoltage()
+        Dim f As frm_FGEditor = StartMainForm()
+        Try
+            f.tbo_kpp.Text = "2"
+            Dim pages As uc_FGEditor() = {AddSegment(f, 1, "0", "0", "4", "800", "10"),
+                                          AddSegment(f, 3, "10", "0", "0", "800", "10"),
+                                          AddSegment(f, 5, "10", "0", "0", "800", "10")}
+            Assert.True(CallPrivate(f, "Open_CSVFile", WriteLTable("0;0,02", "4;0,015", "8;0,012", "12;0,01", "20;0,006")))
+            For i As Integer = 0 To pages.Length - 1
+                f.tc_WaveformSegments.SelectedIndex = i
+                pages(i).btn_CalculateThisWaveformSegment.PerformClick()
+                For Each u As strct_lstOfEntries In pages(i).plstPolynomeADV.lstdUx
+                    Dim dStart As Double = u.dXnStart
+                    Assert.Equal(CDbl(Rows(pages(i)).Select().First(Function(r) Math.Abs(CDbl(r(1)) - dStart) < 0.0000001)(3)), u.dc, 6)
+                Next
+            Next
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LinearDownward_OnTheFirstPage_StartsItsPiecesAtTheUpperLimit()
+        Dim f As frm_FGEditor = StartMainForm()
+        Try
+            Dim uc As uc_FGEditor = AddSegment(f, 6, "6", "0", "2", "400", "1")
+            Assert.True(CallPrivate(f, "Open_CSVFile", WriteLTable("0;0,02", "4;0,015", "8;0,012", "12;0,01", "20;0,006")))
+            uc.btn_CalculateThisWaveformSegment.PerformClick()
+            Assert.Equal(6.0, CDbl(Rows(uc).Rows(0)(2)), 9)
+            Assert.Equal({"I(0) : a=0,000 b=-400,000 c=6,000 [0,000...0,005]", "I(1) : a=0,000 b=-400,000 c=4,000 [0,005...0,010]"}, uc.cbo_Ipolynominal.Items.Cast(Of String))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MissingTableOrType_StopsTheCalculationWithItsMessage()
         Dim f As frm_FGEditor = StartMainForm()
         Try
