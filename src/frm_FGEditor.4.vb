@@ -436,6 +436,10 @@ Partial Public Class frm_FGEditor
                                                 Case "cbo_TimeIntervalForSimulation"
                                                     cbo_TimeIntervalForSimulation.SelectedIndex = .ReadElementContentAsInt
                                                     cbo_TimeIntervalForSimulation.BackColor = Color.White
+                                                    ' Setting the index in code raises no SelectionChangeCommitted.
+                                                    cbo_TimeIntervalForSimulation_SelectionChangeCommitted(cbo_TimeIntervalForSimulation, EventArgs.Empty)
+                                                Case "chk_StayInGridDuringSimulation"
+                                                    chk_StayInGridDuringSimulation.Checked = .ReadElementContentAsBoolean
                                             End Select
                                         End If
                                     ElseIf strXMLReaderCurrentElementValue.StartsWith("RatioTableReference") Then

@@ -89,7 +89,9 @@ Public Class FileTests
             AddSegment(f, 4, "0", "5", "0", "0", "0", "0,1")
             AddSegment(f, 6, "5", "0", "1", "100", "10")
             f.tbo_R.Text = "0,2"
-            f.cbo_FGOutputFrequency.SelectedIndex = 2
+            f.cbo_FGMaximumIntervalLengthInMilliSeconds.SelectedIndex = 6
+            f.cbo_TimeIntervalForSimulation.SelectedIndex = 1
+            f.chk_StayInGridDuringSimulation.Checked = True
             Assert.True(CallPrivate(f, "Open_CSVFile", sCsv))
             Assert.StartsWith("*", f.Text)
 
@@ -122,7 +124,10 @@ Public Class FileTests
             Dim uc As uc_FGEditor = Page(g, 1)
             Assert.Equal({"5", "1", "100", "10"}, {uc.tbo_I_UpperLimit.Text, uc.tbo_I_LowerLimit.Text, uc.tbo_di_dt.Text, uc.tbo_tround.Text})
             Assert.Equal("0,3", g.tbo_R.Text)
-            Assert.Equal(2, g.cbo_FGOutputFrequency.SelectedIndex)
+            Assert.Equal(6, g.cbo_FGMaximumIntervalLengthInMilliSeconds.SelectedIndex)
+            ' The pages take the stored simulation step and stay in the grid.
+            Assert.Equal("0,0005", uc.lbl_StepWidthDependingOnTheFGOutputFrequency.Text)
+            Assert.True(uc.chk_StayWithinTheGrid.Checked)
             Assert.Equal(15.0, CDbl(CType(GetPrivate(g, "dtL"), DataTable).Rows(3)(0)))
 
             ' New resets the editor and, on No, drops the table.
