@@ -46,9 +46,8 @@ Partial Public Class uc_FGEditor
             Dim sTabPageText As String = tc.TabPages(iIndexTabPageCurrent).Text
             'The index of the '*' is determined.
             iPosAstData = sTabPageText.IndexOf("*")
-            ' The recalculation flag follows the marker, so removing the asterisk also clears the
-            ' need to recalculate.
-            bCurrentTabPageMustBeReCalculated = bShowIt
+            ' A marker sets the recalculation flag; only a calculation clears it.
+            If bShowIt Then bCurrentTabPageMustBeReCalculated = True
             'The asterisk is removed if it is displayed, but should not be.
             If iPosAstData = 0 And bShowIt = False Then sTabPageText = sTabPageText.Remove(0, 1)
             'If no '*' is in the Text, then it is prepended and the calling form is informed that it has changed (evt_UserChangedControlSettings). 

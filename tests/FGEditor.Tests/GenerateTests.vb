@@ -62,6 +62,11 @@ Public Class GenerateTests
 
             Page(f, 1).tbo_di_dt.Text = "50"
             Assert.Contains("needs to be recalculated", Messages(Sub() Assert.False(Collect()(0))))
+            ' Saving clears the page's mark, not its need to be calculated again.
+            Answer("No")
+            AnswerFileDialogs(Path.Combine(TempDir(), "wave.xfge"))
+            f.mnu_FileSaveAsXFGEFile.PerformClick()
+            Assert.Contains("needs to be recalculated", Messages(Sub() Assert.False(Collect()(0))))
         Finally
             CloseForm(f)
         End Try
