@@ -136,6 +136,7 @@ Partial Public Class frm_FGEditor
                 'if the previous calculation config was saved successfully then continue else cancel
                 bContinue = Me.Save
             ElseIf dlgResults = DialogResult.Cancel Then
+                bOpeningXFGE_File = False
                 Exit Sub
             End If
         End If

@@ -370,6 +370,8 @@ Partial Public Class frm_FGEditor
 
       Catch ex As Exception
 
+        ' Closing releases the file, so a later save can write it again.
+        writer.Close()
         ShowMsg(ex, "[Save_XFGEFile()]", ShowMsgImage.SimpleError)
 
       End Try
@@ -500,6 +502,11 @@ Partial Public Class frm_FGEditor
         ' Same folder on both sides gives just the file name; for example, C:\A\x.xfge and
         ' C:\A\t.csv give t.csv.
         strRelativePath = strRelativeToPath & strToFileName
+
+      Else
+
+        ' On another drive no relative path exists, so the target path is kept as it is.
+        strRelativePath = strToDir
 
       End If
 
@@ -682,6 +689,14 @@ Partial Public Class frm_FGEditor
     Dim dHighestUmaxValue As Double = -1.0E+009
     Dim dLowestUminValue As Double = 1.0E+009
 
+    ' Imax and Umax on the PCA [TabPage] must be numbers before they can be compared.
+    If Not Double.TryParse(tbo_PCAImax.Text, 0) Or Not Double.TryParse(tbo_PCAUmax.Text, 0) Then
+
+      ShowMsg("Imax and Umax on the PCA [TabPage] must be numeric.", ShowMsgButtons.OK, "Value is not numeric", ShowMsgImage.SimpleError)
+      Return False
+
+    End If
+
     For iCntTabPages As Int32 = 0 To lstTabPages.Count - 1
 
       Dim dValue As Double
@@ -856,13 +871,14 @@ Partial Public Class frm_FGEditor
     ByVal dI_UpperLimit As Double, ByVal dI_LowerLimit As Double _
   ) As Boolean
 
-    ' The extension is lowercased first so that the ".pol" replacement also matches ".POL". For
-    ' example, Test.POL becomes Test_I.pol; a name already ending in _I is left as is.
+    ' The extension is lowercased first, and the suffix goes before it, whatever it is. For
+    ' example, Test.POL becomes Test_I.pol and wave.txt becomes wave_I.txt; a name already ending
+    ' in _I is left as is.
     sOutput_POLFilePathAndName = System.IO.Path.ChangeExtension(sOutput_POLFilePathAndName, System.IO.Path.GetExtension(sOutput_POLFilePathAndName).ToLowerInvariant)
 
     If Not System.IO.Path.GetFileNameWithoutExtension(sOutput_POLFilePathAndName).EndsWith("_I") Then
 
-      sOutput_POLFilePathAndName = sOutput_POLFilePathAndName.Replace(".pol", "_I.pol")
+      sOutput_POLFilePathAndName = System.IO.Path.ChangeExtension(sOutput_POLFilePathAndName, Nothing) & "_I" & System.IO.Path.GetExtension(sOutput_POLFilePathAndName)
 
     End If
 
@@ -930,7 +946,7 @@ Partial Public Class frm_FGEditor
     ' choosing Test_I.pol gives Test_I_U.pol here.
     If Not System.IO.Path.GetFileNameWithoutExtension(sOutput_POLFilePathAndName).EndsWith("_U") Then
 
-      sOutput_POLFilePathAndName = sOutput_POLFilePathAndName.Replace(".pol", "_U.pol")
+      sOutput_POLFilePathAndName = System.IO.Path.ChangeExtension(sOutput_POLFilePathAndName, Nothing) & "_U" & System.IO.Path.GetExtension(sOutput_POLFilePathAndName)
 
     End If
 

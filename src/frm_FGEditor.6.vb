@@ -93,11 +93,13 @@ Partial Public Class frm_FGEditor
             processBat.WaitForExit()
         Catch ex As Exception
             ShowMessage.ShowMessage.ShowMsg(ex, "[" & sCommandFilePathAndName & "] - within [ExecuteSig2Dig] could not be executed.", ShowMessage.ShowMsgImage.Error_Red)
+            ' A failed start leaves no run.bat behind and no PAR file to go on with.
+            My.Computer.FileSystem.DeleteFile(sCommandFilePathAndName)
+            Return False
         End Try
 
-        ' This runs even when the start failed, so no run.bat is left behind.
         My.Computer.FileSystem.DeleteFile(sCommandFilePathAndName)
-        ' These fields are set only after the space checks have passed.
+        ' These fields are set only after the space checks have passed and the tool has run.
         sPOLFilePathAndName = sInput_POLFilePathAndName
 
         sPARFilePathAndName = sOutput_PARFilePathAndName
@@ -363,9 +365,10 @@ Partial Public Class frm_FGEditor
         ' Cleanup
         '____________________________________________________________________________
 
-        My.Computer.FileSystem.DeleteFile(sPOLFilePathAndName_I)
-        ' Both POL files are deleted only after both converter runs have read them.
-        My.Computer.FileSystem.DeleteFile(sPOLFilePathAndName_U)
+        ' Both POL files are deleted only after both converter runs have read them. A POL file
+        ' that could not be written has no path of its own here and is passed over.
+        If File.Exists(sPOLFilePathAndName_I) Then My.Computer.FileSystem.DeleteFile(sPOLFilePathAndName_I)
+        If File.Exists(sPOLFilePathAndName_U) Then My.Computer.FileSystem.DeleteFile(sPOLFilePathAndName_U)
 
 
     End Sub
@@ -426,22 +429,22 @@ Partial Public Class frm_FGEditor
                                    sOutput_PARFilePathAndName:=sPARFilePathAndName) = False Then Exit Sub
 
                 ' Output names come from the chosen name, e.g. wave.hex gives wave_I.hex and
-                ' wave_U.hex.
-                Convert_PAR2HEXFile(sPARFilePathAndName, saveFileDialog.FileName.Replace(".hex", "_I.hex"))
+                ' wave_U.hex; the suffix goes before whatever extension the name has.
+                Convert_PAR2HEXFile(sPARFilePathAndName, Path.ChangeExtension(saveFileDialog.FileName, Nothing) & "_I" & Path.GetExtension(saveFileDialog.FileName))
 
                 If ExecuteSig2Dig(sInput_POLFilePathAndName:=sPOLFilePathAndName_U,
                                    sOutput_PARFilePathAndName:=sPARFilePathAndName) = False Then Exit Sub
 
-                Convert_PAR2HEXFile(sPARFilePathAndName, saveFileDialog.FileName.Replace(".hex", "_U.hex"))
+                Convert_PAR2HEXFile(sPARFilePathAndName, Path.ChangeExtension(saveFileDialog.FileName, Nothing) & "_U" & Path.GetExtension(saveFileDialog.FileName))
             End If
         End If
 
         ' Cleanup
         '____________________________________________________________________________
-        My.Computer.FileSystem.DeleteFile(sPOLFilePathAndName_I)
-        My.Computer.FileSystem.DeleteFile(sPOLFilePathAndName_U)
+        If File.Exists(sPOLFilePathAndName_I) Then My.Computer.FileSystem.DeleteFile(sPOLFilePathAndName_I)
+        If File.Exists(sPOLFilePathAndName_U) Then My.Computer.FileSystem.DeleteFile(sPOLFilePathAndName_U)
         ' temp.par is removed only after both conversions have read it.
-        My.Computer.FileSystem.DeleteFile(sPARFilePathAndName)
+        If File.Exists(sPARFilePathAndName) Then My.Computer.FileSystem.DeleteFile(sPARFilePathAndName)
     End Sub
 
     Private Sub mnu_HelpInfo_Click(sender As Object, e As EventArgs) Handles mnu_HelpInfo.Click

@@ -109,6 +109,13 @@ Public Class FileTests
             Assert.Equal("*wave.xfge", f.Text)
             Assert.Contains("successfully saved", Messages(Sub() f.mnu_FileSaveXFGEFile.PerformClick()))
             Assert.Equal("wave.xfge", f.Text)
+
+            ' A save that fails part-way releases the file for the next one.
+            f.cbo_TimeIntervalForSimulation.SelectedIndex = -1
+            Assert.Contains("[Save_XFGEFile()]", Messages(Sub() f.mnu_FileSaveXFGEFile.PerformClick()))
+            f.cbo_TimeIntervalForSimulation.SelectedIndex = 1
+            SetPrivate(f, "sXFGEFilePathAndName", sXfge)
+            Assert.Contains("successfully saved", Messages(Sub() f.mnu_FileSaveXFGEFile.PerformClick()))
         Finally
             CloseForm(f)
         End Try
@@ -157,7 +164,7 @@ Public Class FileTests
         Assert.Equal("t.csv", GetRelativePathOf(f, sXfge, Path.Combine(sA, "B", "t.csv")))
         Assert.Equal(Path.Combine("D", "t.csv"), GetRelativePathOf(f, sXfge, Path.Combine(sA, "B", "D", "t.csv")))
         Assert.Equal(Path.Combine("..", "C", "t.csv"), GetRelativePathOf(f, sXfge, Path.Combine(sA, "C", "t.csv")))
-        Assert.Null(GetRelativePathOf(f, sXfge, Path.Combine("C", "t.csv")))
+        Assert.Equal(Path.Combine("C", "t.csv"), GetRelativePathOf(f, sXfge, Path.Combine("C", "t.csv")))
         Assert.Null(GetRelativePathOf(f, "", "t.csv"))
         f.Dispose()
     End Sub

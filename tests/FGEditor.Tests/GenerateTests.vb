@@ -52,6 +52,9 @@ Public Class GenerateTests
             f.tbo_PCAUmax.Text = "0,4"
             Assert.Contains("Violation of the Umax limit", Messages(Sub() Assert.False(Collect()(0))))
             f.tbo_PCAUmax.Text = "10"
+            f.tbo_PCAImax.Text = ""
+            Assert.Contains("must be numeric", Messages(Sub() Assert.False(Collect()(0))))
+            f.tbo_PCAImax.Text = "10"
 
             f.chk_PCAPSUBipolar.Checked = False
             Dim r As Object() = Collect()
@@ -81,7 +84,9 @@ Public Class GenerateTests
         CallPrivate(f, "Write_POLFile_I", Path.Combine(sDir, "b_I.pol"), lst, 1.0, 0.0)
         CallPrivate(f, "Write_POLFile_U", Path.Combine(sDir, "b_I.pol"), lst, 1.0, 0.0)
         CallPrivate(f, "Write_POLFile_U", Path.Combine(sDir, "c_U.pol"), lst, 1.0, 0.0)
-        Assert.Equal({"a_I.pol", "b_I.pol", "b_I_U.pol", "c_U.pol"}, Directory.GetFiles(sDir).Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s, StringComparer.Ordinal))
+        CallPrivate(f, "Write_POLFile_I", Path.Combine(sDir, "d.txt"), lst, 1.0, 0.0)
+        CallPrivate(f, "Write_POLFile_U", Path.Combine(sDir, "d.txt"), lst, 1.0, 0.0)
+        Assert.Equal({"a_I.pol", "b_I.pol", "b_I_U.pol", "c_U.pol", "d_I.txt", "d_U.txt"}, Directory.GetFiles(sDir).Select(Function(s) Path.GetFileName(s)).OrderBy(Function(s) s, StringComparer.Ordinal))
         f.Dispose()
     End Sub
 
@@ -97,7 +102,7 @@ Public Class GenerateTests
             ' Mono cannot shell-execute the batch file; the program reports that itself.
             Assert.Contains("within [ExecuteSig2Dig] could not be executed", Messages(Sub() f.mnu_GenPARFileFromPOLFile.PerformClick()))
             Assert.False(File.Exists(Path.Combine(sDir, "run.bat")))
-            Assert.Equal(Path.Combine(sDir, "wave_I.par"), GetPrivate(f, "sPARFilePathAndName"))
+            Assert.NotEqual(Path.Combine(sDir, "wave_I.par"), GetPrivate(f, "sPARFilePathAndName"))
         Finally
             CloseForm(f)
         End Try
@@ -149,18 +154,18 @@ Public Class GenerateTests
             Dim sDir As String = TempDir()
             AnswerFileDialogs(Path.Combine(sDir, "wave.par"))
             Dim s As String = Messages(Sub() f.mnu_GenPARFileDirect.PerformClick())
-            Assert.Equal(2, s.Split({"could not be executed"}, StringSplitOptions.None).Length - 1)
+            ' A failed tool run stops the entry before the voltage run.
+            Assert.Equal(1, s.Split({"could not be executed"}, StringSplitOptions.None).Length - 1)
             Assert.Contains("run.bat", s)
-            Assert.Empty(Directory.GetFiles(sDir))
+            Assert.Equal({"temp_I.pol", "temp_U.pol"}, Directory.GetFiles(sDir).Select(Function(x) Path.GetFileName(x)).OrderBy(Function(x) x, StringComparer.Ordinal))
 
             ' The .hex entry converts the tool's .par output; here the tool could not run, so
-            ' there is no temp.par to read.
+            ' it stops without looking for temp.par.
             AnswerFileDialogs(Path.Combine(sDir, "wave.hex"))
             Dim ex As Exception = Nothing
             s = Messages(Sub() ex = Record.Exception(Sub() f.mnu_GenHEXFileDirect.PerformClick()))
-            Assert.Contains("could not be executed", s)
-            Assert.IsType(Of FileNotFoundException)(ex)
-            Assert.EndsWith("temp.par", CType(ex, FileNotFoundException).FileName)
+            Assert.Equal(1, s.Split({"could not be executed"}, StringSplitOptions.None).Length - 1)
+            Assert.Null(ex)
         Finally
             CloseForm(f)
         End Try
