@@ -105,7 +105,7 @@ Public Class frm_ILPolynomial
             Next
             rtb_Polynimial.Text = str
             SuperSubscriptChar(lstIdx)
-            nud_Degree.Value = value.Item1.Count - 1
+            nud_Degree.Value = value.Item2.Max()
         End Set
     End Property
 
@@ -286,7 +286,13 @@ Public Class frm_ILPolynomial
         ' the degree of the polynomial to fit
         Dim _iDegree = Convert.ToInt32(nud_Degree.Value)
         ' make the trendline
-        lstBestCoeffs = FindPolynomialLeastSquaresFit(lstPoints, _iDegree)
+        Try
+            lstBestCoeffs = FindPolynomialLeastSquaresFit(lstPoints, _iDegree)
+        Catch ex As ArithmeticException
+            ShowMessage.ShowMessage.ShowMsg(ex, "Choose a degree below the number of different I values.", ShowMessage.ShowMsgImage.Error_Red)
+            Cursor = Cursors.Default
+            Exit Sub
+        End Try
 
         ' Show the solutions
         bHasSolution = True
@@ -334,9 +340,10 @@ Public Class frm_ILPolynomial
         Dim matches As MatchCollection = Regex.Matches(sPolynom, regexPattern)
 
         ' Text outside matched terms, such as the "y =" prefix, is ignored. A lone sign before x
-        ' counts as 1 or -1, x without an exponent is power 1, and a bare number is power 0.
+        ' counts as 1 or -1, and so does a bare x with no letter before it, such as the first term
+        ' of "y = x2 + 1". x without an exponent is power 1, and a bare number is power 0.
         For Each match As Match In matches
-            If match.Groups(1).Success AndAlso match.Groups(1).Value <> "" Then
+            If Not match.Groups(4).Success AndAlso (match.Groups(1).Value <> "" OrElse match.Index = 0 OrElse Not Char.IsLetter(sPolynom(match.Index - 1))) Then
                 Dim coefficientValue As String = match.Groups(1).Value ' Coefficient
                 Dim exponent As Integer = 1 ' Default exponent is 1
 
@@ -353,7 +360,7 @@ Public Class frm_ILPolynomial
                     Next
                 End If
 
-                Dim coefficient As Double = If(coefficientValue = "+" OrElse coefficientValue = "-",
+                Dim coefficient As Double = If(coefficientValue = "" OrElse coefficientValue = "+" OrElse coefficientValue = "-",
                                                 If(coefficientValue = "-", -1, 1),
                                                 Double.Parse(coefficientValue, culture))
                 ' A repeated power overwrites the earlier term; the last one in the text wins.
@@ -386,12 +393,12 @@ Public Class frm_ILPolynomial
             Next
             lbl_Split.Text = oText.ToString
             ' The caller is told only about a polynomial with at least one parsed term. Any
-            ' exception from parsing or from event handlers is caught below and dropped.
+            ' exception from parsing or from event handlers is caught below and shown.
             If tplReturn.Item1.Count > 0 Then
                 RaiseEvent evt_frm_ILPolynomial_To_frmFGEditor_lstCoefficients(Me, tplReturn)
             End If
         Catch ex As Exception
-
+            ShowMessage.ShowMessage.ShowMsg(ex, "[btn_VerifyCoefficients_Click]", ShowMessage.ShowMsgImage.Error_Red)
         End Try
 
     End Sub

@@ -33,6 +33,11 @@ Public Class PolynomialTests
             Ctl(Of RichTextBox)(p, "rtb_Polynimial").Text = "y = 0,0005x2 + 0,01"
             Ctl(Of Button)(p, "btn_VerifyCoefficients").PerformClick()
             Assert.Equal(0.028, uc.DetermineAssociated_L_of_I(6), 9)
+
+            ' A degree that the table's I values cannot determine is refused with a message.
+            Ctl(Of NumericUpDown)(p, "nud_Degree").Value = 4
+            Assert.Contains("no unique solution", Messages(Sub() Ctl(Of Button)(p, "btn_CreateTrendlineAndItsPolynomial").PerformClick()))
+            Assert.Equal(Cursors.Default, p.Cursor)
             p.Close()
             Assert.Null(GetPrivate(f, "frm_ILPolynomial_evts"))
         Finally
@@ -54,6 +59,10 @@ Public Class PolynomialTests
         Assert.Equal({2}, t.Item2)
         Assert.Equal({1.0}, t.Item1)
         Assert.Empty(Parse("y = ...").Item1)
+        t = Parse("y = x2 + 0,01")
+        Assert.Equal({2, 0}, t.Item2)
+        Assert.Equal({1.0, 0.01}, t.Item1)
+        Assert.Empty(Parse("y = ... + Dx3 + Cx2 + Bx + A").Item1)
         p.Dispose()
     End Sub
 
