@@ -149,10 +149,10 @@ Public Class frm_ZGraphResults
                 For Each _tab As Control In _c.Controls
                     ' This matches on the page Name, set in PopulateDataGridView as "TabPage" plus
                     ' the number.
-                    If TypeOf _tab Is TabPage AndAlso Convert.ToBoolean(_tab.Name.Contains(sTabPageName)) Then
+                    If TypeOf _tab Is TabPage AndAlso _tab.Name = sTabPageName Then
                         For Each _dgv As Control In _tab.Controls
                             If TypeOf _dgv Is DataGridView Then
-                                ' Only the first grid found in the first matching page is unbound.
+                                ' Only the first grid found in the page of that name is unbound.
                                 ' The result is False when no such page holds a grid.
                                 CType(_dgv, DataGridView).DataSource = Nothing
                                 Return True
@@ -200,7 +200,7 @@ Public Class frm_ZGraphResults
 
             If TypeOf _c Is TabControl AndAlso _c.Name = "tc_dgv" Then
                 For Each _tab As Control In _c.Controls
-                    If TypeOf _tab Is TabPage AndAlso Convert.ToBoolean(_tab.Name.Contains(sTabPageName)) Then
+                    If TypeOf _tab Is TabPage AndAlso _tab.Name = sTabPageName Then
                         For Each _obj As Control In _tab.Controls
                             If TypeOf _obj Is DataGridView Then
                                 new_dgv = _obj
@@ -670,12 +670,12 @@ Public Class frm_ZGraphResults
         yMin = zgc.GraphPane.YAxis.Scale.Min
         yMax = zgc.GraphPane.YAxis.Scale.Max
 
-        ' The box height is taken from the current Y axis range, and its fill is LightSteelBlue.
-        zgBoxObj = New BoxObj(xMin, 0, xMax - xMin, yMax - yMin, Color.Empty, Color.LightSteelBlue)
+        ' The box spans the current Y axis range from its top, and its fill is LightSteelBlue.
+        zgBoxObj = New BoxObj(xMin, yMax, xMax - xMin, yMax - yMin, Color.Empty, Color.LightSteelBlue)
         With zgBoxObj
             .ZOrder = ZOrder.E_BehindCurves
             .IsClippedToChartRect = True
-            .Location.CoordinateFrame = CoordType.XScaleYChartFraction
+            .Location.CoordinateFrame = CoordType.AxisXYScale
             .Location.X = xMin
             ' A new box takes the checkbox state, so a redraw keeps the highlight on or off as the
             ' user set it.

@@ -50,6 +50,9 @@ Public Class WaveformTests
             Dim rect As RectangleF = box.Location.TransformRect(pane)
             Assert.Equal(pane.XAxis.Scale.Transform(0.1), rect.Left, 1)
             Assert.Equal(pane.XAxis.Scale.Transform(0.15), rect.Right, 1)
+            ' and over the whole Y axis range.
+            Assert.Equal(pane.YAxis.Scale.Transform(pane.YAxis.Scale.Max), rect.Top, 1)
+            Assert.Equal(pane.YAxis.Scale.Transform(pane.YAxis.Scale.Min), rect.Bottom, 1)
             Assert.True(box.IsVisible)
             z.btn_SegmentRight.PerformClick()
             Assert.Equal(0, z.tc_dgv.SelectedIndex)
@@ -62,6 +65,22 @@ Public Class WaveformTests
         Finally
             CloseForm(f)
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub ResultGrids_AreFoundByTheirWholePageName()
+        Dim z As New frm_ZGraphResults
+        z.Show()
+        Dim dt As New DataTable
+        For Each sColumn As String In {"Step", "Xn", "Y(A)", "Y(V)"}
+            dt.Columns.Add(sColumn, GetType(Double))
+        Next
+        z.PopulateDataGridView(0, 1, dt)
+        z.PopulateDataGridView(1, 10, dt)
+        z.PopulateDataGridView(0, 1, dt)
+        Assert.Equal({"TabPage1", "TabPage10"}, z.tc_dgv.TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
+        Assert.Equal("dgv_TabPage10", z.tc_dgv.TabPages(1).Controls.OfType(Of DataGridView).Single().Name)
+        z.Close()
     End Sub
 
     <Fact>
