@@ -13,7 +13,7 @@ Partial Public Class uc_FGEditor
             ' When no row has a Y(V) value, 1e9 is returned rather than calling Max on an empty
             ' sequence.
             If dt_ReturnValues.AsEnumerable().Where(Function(r) Not r.IsNull("Y(V)")).Any Then
-                Return dt_ReturnValues.AsEnumerable().Max(Function(r) r.Field(Of Double)("Y(V)"))
+                Return dt_ReturnValues.AsEnumerable().Where(Function(r) Not r.IsNull("Y(V)")).Max(Function(r) r.Field(Of Double)("Y(V)"))
             Else
                 Return 1000000000.0
             End If
@@ -25,7 +25,7 @@ Partial Public Class uc_FGEditor
             ' When no row has a Y(V) value, -1e9 is returned rather than calling Min on an empty
             ' sequence.
             If dt_ReturnValues.AsEnumerable().Where(Function(r) Not r.IsNull("Y(V)")).Any Then
-                Return dt_ReturnValues.AsEnumerable().Min(Function(r) r.Field(Of Double)("Y(V)"))
+                Return dt_ReturnValues.AsEnumerable().Where(Function(r) Not r.IsNull("Y(V)")).Min(Function(r) r.Field(Of Double)("Y(V)"))
             Else
                 Return -1000000000.0
             End If
@@ -36,7 +36,7 @@ Partial Public Class uc_FGEditor
         Get
             ' Same rule for current: 1e9 when no row has a Y(A) value.
             If dt_ReturnValues.AsEnumerable().Where(Function(r) Not r.IsNull("Y(A)")).Any Then
-                Return dt_ReturnValues.AsEnumerable().Max(Function(r) r.Field(Of Double)("Y(A)"))
+                Return dt_ReturnValues.AsEnumerable().Where(Function(r) Not r.IsNull("Y(A)")).Max(Function(r) r.Field(Of Double)("Y(A)"))
             Else
                 Return 1000000000.0
             End If
@@ -47,7 +47,7 @@ Partial Public Class uc_FGEditor
         Get
             ' Same rule for current: -1e9 when no row has a Y(A) value.
             If dt_ReturnValues.AsEnumerable().Where(Function(r) Not r.IsNull("Y(A)")).Any Then
-                Return dt_ReturnValues.AsEnumerable().Min(Function(r) r.Field(Of Double)("Y(A)"))
+                Return dt_ReturnValues.AsEnumerable().Where(Function(r) Not r.IsNull("Y(A)")).Min(Function(r) r.Field(Of Double)("Y(A)"))
             Else
                 Return -1000000000.0
             End If

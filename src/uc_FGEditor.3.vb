@@ -314,7 +314,7 @@ Partial Public Class uc_FGEditor
             Try
                 ' tramp is derived only for the linear types 2 and 6. Every other type shows the
                 ' "tramp" placeholder, so the function then returns False.
-                If (Double.TryParse(tbo_I_UpperLimit.Text, 0) And Double.TryParse(tbo_di_dt.Text, 0) And Double.TryParse(tbo_I_LowerLimit.Text, 0) And tbo_tround.Text <> String.Empty) And (cbo_WaveformSegmentType.SelectedIndex = 2 Or cbo_WaveformSegmentType.SelectedIndex = 6) Then
+                If (Double.TryParse(tbo_I_UpperLimit.Text, 0) And Double.TryParse(tbo_di_dt.Text, 0) And Double.TryParse(tbo_I_LowerLimit.Text, 0) And Double.TryParse(tbo_tround.Text, 0)) And (cbo_WaveformSegmentType.SelectedIndex = 2 Or cbo_WaveformSegmentType.SelectedIndex = 6) Then
                     Dim dDeltaI As Double
                     Dim diind As Double
                     Dim dTr As Double
@@ -326,7 +326,7 @@ Partial Public Class uc_FGEditor
                     'First the rising time of the linear rising is determined.
                     dTr = dDeltaI / diind
                     iNr = CDbl(tbo_tround.Text) / 1000
-                    If double.IsNaN(dDeltaI) Then
+                    If double.IsNaN(dTr) Then
                         lbl_tramp_Result.Text = "tramp"
                     Else
                         Select Case CalcNmbOfRoundings()
@@ -611,6 +611,7 @@ Partial Public Class uc_FGEditor
                 'An error message is generated if no results are available.
                 s = "There was an error. No values ​​could be calculated."
                 ShowMsg(s, "", , , ShowMessage.ShowMsgDefaultButton.Button3)
+                GoTo FunctionEnd
             Else
                 ' The last row holds the segment end point: column 1 is Xn and column 2 is Yn. The
                 ' next tab uses these as its start values.
@@ -651,9 +652,12 @@ Partial Public Class uc_FGEditor
 
         'This line is necessary because some users like to use a period instead of a comma.
         tb.Text = tb.Text.Replace( ".", "," )
-        di_dt = CDbl(tbo_di_dt.Text)
-        dI_lim = CDbl(tbo_I_UpperLimit.Text) - CDbl(tbo_I_LowerLimit.Text)
-        dtLimStart = dI_lim / di_dt / 1000
+        ' The other two boxes may still be empty when this one is left first.
+        If Double.TryParse(tbo_di_dt.Text, 0) And Double.TryParse(tbo_I_UpperLimit.Text, 0) And Double.TryParse(tbo_I_LowerLimit.Text, 0) Then
+            di_dt = CDbl(tbo_di_dt.Text)
+            dI_lim = CDbl(tbo_I_UpperLimit.Text) - CDbl(tbo_I_LowerLimit.Text)
+            dtLimStart = dI_lim / di_dt / 1000
+        End If
 
     End Sub
 

@@ -305,6 +305,7 @@ Partial Public Class uc_FGEditor
                         "Please check and complement the table.",
                         , , ,
                         "Valid inductance (L) table missing")
+                Return -1
 
             ElseIf bLDeterminationInTheMiddle = False Then
                 'Determine the nearest row
@@ -454,8 +455,8 @@ Partial Public Class uc_FGEditor
             If bFromTheEnd = True Then
                 ' From the end, the zero-length row's start and the previous row's end both move
                 ' back one step. The previous row is then checked the same way, since it may now
-                ' have zero length.
-                If _lstL(_iLineIndex - 1).dXEnd = _lstL(_iLineIndex - 1).dXStart Then
+                ' have zero length. The first row has no previous row and keeps its length.
+                If _iLineIndex > 1 AndAlso _lstL(_iLineIndex - 1).dXEnd = _lstL(_iLineIndex - 1).dXStart Then
                     _lstL(_iLineIndex - 1).dXStart -= _dStepWidth
                     _lstL(_iLineIndex - 2).dXEnd -= _dStepWidth
                     CorrectTableValues(_lstL, _iLineIndex - 1, _dStepWidth, bFromTheEnd)

@@ -17,19 +17,19 @@ Partial Public Class uc_FGEditor
             Dim dXnMax As Double = dt_ReturnValues.AsEnumerable().Where(Function(row) Double.TryParse(row.Item("Xn"), 0.0)). _
                                                                    Select(Function(row) CType(row.Item("Xn"), Double)).Max()
 
-            ' Rounding to three places matches the "0.000" label format, so the equality test
-            ' below works at display precision. For example, 1.0004 and 1.0001 both become 1.000
-            ' and count as equal.
-            dXnMin = Math.Round(dXnMin, 3)
-            dXnMax = Math.Round(dXnMax, 3)
+            ' Rounding outward to three places matches the "0.000" label format and keeps every
+            ' point inside the axis; floating residue below 1e-9 is dropped first. For example,
+            ' 1.0001 to 1.0004 gives 1.000 to 1.001, and 0.10000000000000007 stays 0.1.
+            dXnMin = Math.Floor(Math.Round(dXnMin * 1000, 6)) / 1000
+            dXnMax = Math.Ceiling(Math.Round(dXnMax * 1000, 6)) / 1000
 
             Dim dYAMin As Double = dt_ReturnValues.AsEnumerable().Where(Function(row) Double.TryParse(row.Item("Y(A)"), 0.0)). _
                                                                   Select(Function(row) CType(row.Item("Y(A)"), Double)).Min()
             Dim dYAMax As Double = dt_ReturnValues.AsEnumerable().Where(Function(row) Double.TryParse(row.Item("Y(A)"), 0.0)). _
                                                                   Select(Function(row) CType(row.Item("Y(A)"), Double)).Max()
 
-            dYAMin = Math.Round(dYAMin, 3)
-            dYAMax = Math.Round(dYAMax, 3)
+            dYAMin = Math.Floor(Math.Round(dYAMin * 1000, 6)) / 1000
+            dYAMax = Math.Ceiling(Math.Round(dYAMax * 1000, 6)) / 1000
 
             With chrt_Chart_A
                 '-------------------------------------------------
@@ -173,9 +173,9 @@ Partial Public Class uc_FGEditor
     End Sub
 
     Private Sub TextBox1_Leave(sender As Object, e As EventArgs) Handles TextBox1.Leave
-        ' The implicit conversion throws for text that is not a whole number, including empty
-        ' text.
-        Dim iRowNumber As Integer = TextBox1.Text
+        ' Text that is not a whole number, including empty text, jumps nowhere.
+        Dim iRowNumber As Integer
+        If Not Integer.TryParse(TextBox1.Text, iRowNumber) Then Exit Sub
 
         ' Row numbers are zero-based. The check keeps the index inside the grid, and the jump
         ' selects the first column of that row.

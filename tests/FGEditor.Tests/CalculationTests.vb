@@ -146,6 +146,22 @@ Public Class CalculationTests
     End Sub
 
     <Fact>
+    Public Sub Ramp_WithANewLAtEverySampleInTheGrid_KeepsOnePiecePerStep()
+        Dim f As frm_FGEditor = StartMainForm()
+        Try
+            Dim uc As uc_FGEditor = AddSegment(f, 2, "3", "0", "0", "1000", "0")
+            uc.chk_StayWithinTheGrid.Checked = True
+            Assert.True(CallPrivate(f, "Open_CSVFile", WriteLTable("0;0,01", "0,5;0,009", "1,5;0,008", "2,5;0,007", "3,5;0,006")))
+            ' Each range is one step long, so correcting the last one moves every start back to the first.
+            Assert.Equal("", Messages(Sub() uc.btn_CalculateThisWaveformSegment.PerformClick()))
+            Assert.Equal({"I(0) : a=0,000 b=1000,000 c=0,000 [0,000...0,001]", "I(1) : a=0,000 b=1000,000 c=1,000 [0,001...0,002]",
+                          "I(2) : a=0,000 b=1000,000 c=2,000 [0,002...0,003]"}, uc.cbo_Ipolynominal.Items.Cast(Of String))
+        Finally
+            CloseForm(f)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MissingTableOrType_StopsTheCalculationWithItsMessage()
         Dim f As frm_FGEditor = StartMainForm()
         Try

@@ -102,6 +102,9 @@ Public Class SegmentTests
             uc.tbo_di_dt.Text = "100"
             uc.cbo_WaveformSegmentType.SelectedIndex = 4
             Assert.Equal("tramp", uc.lbl_tramp_Result.Text)
+            ' The upper limit may be left before di/dt is typed.
+            uc.tbo_di_dt.Text = ""
+            CallPrivate(uc, "tbo_I_UpperLimit_Leave", uc.tbo_I_UpperLimit, EventArgs.Empty)
         Finally
             CloseForm(f)
         End Try
