@@ -396,9 +396,9 @@ Partial Public Class frm_FGEditor
         Try
             If dgv_L.CurrentCell IsNot Nothing Then
                 If e.ClickedItem.Text.Contains("Remove") Then
-                    ' The grid row index is used directly as the DataTable row index. This holds
-                    ' only while the grid shows the table rows in table order.
-                    Dim iRowIndex As Integer = Me.dgv_L.CurrentCell.RowIndex
+                    ' The table row is taken from the grid row's bound item, so a grid sorted by a
+                    ' column header removes the row it shows.
+                    Dim iRowIndex As Integer = Me.dtL.Rows.IndexOf(CType(Me.dgv_L.CurrentRow.DataBoundItem, DataRowView).Row)
                     Me.dtL.Rows.RemoveAt(iRowIndex)
                     Me.bsL.ResetBindings(False)
                 End If
@@ -610,8 +610,9 @@ Partial Public Class frm_FGEditor
         Dim bFileLoaded As Boolean = False
         'Disable Event onChanged temporarily
         Dim tp_parent As Control = Me.dgv_L.Parent
+        Dim objReader As IO.StreamReader = Nothing
         Try
-            Dim objReader As New IO.StreamReader(sSelectedCSVFilePathAndName, System.Text.Encoding.Default)
+            objReader = New IO.StreamReader(sSelectedCSVFilePathAndName, System.Text.Encoding.Default)
             If TypeOf tp_parent Is TabPage Then
                 Me.bdgv_L_Changed = False
                 Me.SetRemoveAsteriskInTabPageTitel(tp_parent, New MyGenericEventArgs(False))
@@ -659,6 +660,8 @@ Partial Public Class frm_FGEditor
             bFileLoaded = True
 
         Catch ex As Exception
+            ' A line that cannot be added ends the load; the file is released all the same.
+            If objReader IsNot Nothing Then objReader.Close()
             ShowMessage.ShowMessage.ShowMsg(ex)
         End Try
         ' Reset after the Try block so that a failed load does not leave title updates suppressed.
