@@ -206,20 +206,15 @@ Partial Public Class frm_FGEditor
 
             'Check if this is in changed-State and can be saved !
             If tc_WaveformSegments.TabPages(k).Text.IndexOf("*") >= 0 Then
-                Dim msgIcon As ShowMessage.ShowMsgImage
-                Dim msg As String = "The content of this TabPage has been changed and not yet saved." &
-                                  ControlChars.Cr &
-                                  "Do you want to save the configuration file before removing this TabPage?"
-                Dim msgTitle As String = "Click YES to continue saving," &
-                  vbCrLf & "Click NO to continue without saving. " &
-                  vbCrLf & "Click CANCEL to abort"
-                msgIcon = CType(7, ShowMessage.ShowMsgImage)
-                Dim msgButton As ShowMessage.ShowMsgButtons = CType(3, ShowMessage.ShowMsgButtons)
-                Dim msgDefaultButton As ShowMessage.ShowMsgDefaultButton = CType(2, ShowMessage.ShowMsgDefaultButton)
-                Dim msgTitleButton3 As String = "Save before removing"
-                Dim FontName As String = "Microsoft Sans Serif"
-                Dim dr As DialogResult
-                dr = ShowMessage.ShowMessage.ShowMsg(msg, msgTitle, msgIcon, msgButton, msgDefaultButton, msgTitleButton3, FontName)
+                Dim dr As DialogResult = ShowMessage.ShowMessage.ShowMsg(
+                    "The content of this TabPage has been changed and not yet saved." &
+                    ControlChars.Cr &
+                    "Do you want to save the configuration file before removing this TabPage?",
+                    "Click YES to continue saving," &
+                    vbCrLf & "Click NO to continue without saving. " &
+                    vbCrLf & "Click CANCEL to abort",
+                    ShowMessage.ShowMsgImage.Question, ShowMessage.ShowMsgButtons.YesNoCancel, ShowMessage.ShowMsgDefaultButton.Button2,
+                    "Save before removing", "Microsoft Sans Serif")
                 ' Cancel, or a Yes whose save fails, keeps the page. No removes it without saving.
                 If dr = Windows.Forms.DialogResult.Cancel OrElse
                    (dr = Windows.Forms.DialogResult.Yes AndAlso
@@ -413,7 +408,7 @@ Partial Public Class frm_FGEditor
                 End If
             End If
         Catch ex As Exception
-            ShowMessage.ShowMessage.ShowMsg(ex, e.ClickedItem.Text, CType(0, ShowMessage.ShowMsgImage))
+            ShowMessage.ShowMessage.ShowMsg(ex, e.ClickedItem.Text, ShowMessage.ShowMsgImage.None)
         End Try
     End Sub
 
@@ -430,8 +425,8 @@ Partial Public Class frm_FGEditor
                     ' Values are parsed with a comma decimal mark, the same form produced when
                     ' text boxes are left and when CSV lines are loaded.
                     If Not Double.TryParse(e.FormattedValue.ToString.Replace(".", ","), d) Then
-                        ShowMessage.ShowMessage.ShowMsg("The value must be numeric.", CType(0, ShowMessage.ShowMsgButtons),
-                                  "Value is not numeric", CType(1, ShowMessage.ShowMsgImage))
+                        ShowMessage.ShowMessage.ShowMsg("The value must be numeric.", ShowMessage.ShowMsgButtons.OK,
+                                  "Value is not numeric", ShowMessage.ShowMsgImage.Warning)
                         ' Replaces the rejected text.
                         dgv_L.EditingControl.Text = "0"
                         Me.bdgv_L_Changed = True
@@ -453,17 +448,8 @@ Partial Public Class frm_FGEditor
         ' In the grid the new-entry row counts as a row, so more than one row means there is real
         ' data that was never saved to a file.
         If (Me.sCSVFilePathAndName = String.Empty And Me.dgv_L.Rows.Count > 1) Or Me.bdgv_L_Changed = True Then
-            Dim dr As DialogResult
-
-            Dim msg As String = "Save changes before?"
-            Dim msgTitle As String = ""
-            Dim msgIcon As ShowMessage.ShowMsgImage = CType(2, ShowMessage.ShowMsgImage)
-            Dim msgButton As ShowMessage.ShowMsgButtons = CType(3, ShowMessage.ShowMsgButtons)
-            Dim msgDefaultButton As ShowMessage.ShowMsgDefaultButton = CType(2, ShowMessage.ShowMsgDefaultButton)
-            Dim msgTitleButton3 As String = "Save changes"
-            Dim FontName As String = "Microsoft Sans Serif"
-
-            dr = ShowMessage.ShowMessage.ShowMsg(msg, msgTitle, msgIcon, msgButton, msgDefaultButton, msgTitleButton3, FontName)
+            Dim dr As DialogResult = ShowMessage.ShowMessage.ShowMsg("Save changes before?", "", ShowMessage.ShowMsgImage.Warning_Yellow,
+                ShowMessage.ShowMsgButtons.YesNoCancel, ShowMessage.ShowMsgDefaultButton.Button2, "Save changes", "Microsoft Sans Serif")
 
             If dr = Windows.Forms.DialogResult.Yes Then
                 ' When the save is cancelled or fails it returns False, and the table is kept.
@@ -538,9 +524,9 @@ Partial Public Class frm_FGEditor
                 ShowMessage.ShowMessage.ShowMsg(
                   "The file could not be written to. It may already be open." & vbCrLf,
                   "Error: " & ex.Message,
-                  CType(3, ShowMessage.ShowMsgImage),
-                  CType(0, ShowMessage.ShowMsgButtons),
-                  CType(3, ShowMessage.ShowMsgDefaultButton),
+                  ShowMessage.ShowMsgImage.Error,
+                  ShowMessage.ShowMsgButtons.OK,
+                  ShowMessage.ShowMsgDefaultButton.Button3,
                   "File access error",
                   "Microsoft Sans Serif")
 
@@ -548,9 +534,9 @@ Partial Public Class frm_FGEditor
                 ShowMessage.ShowMessage.ShowMsg(
                   "An unexpected error occurred." & vbCrLf,
                   "Error: " & ex.Message,
-                  CType(3, ShowMessage.ShowMsgImage),
-                  CType(0, ShowMessage.ShowMsgButtons),
-                  CType(3, ShowMessage.ShowMsgDefaultButton),
+                  ShowMessage.ShowMsgImage.Error,
+                  ShowMessage.ShowMsgButtons.OK,
+                  ShowMessage.ShowMsgDefaultButton.Button3,
                   "Unexpected error",
                   "Microsoft Sans Serif")
             End Try

@@ -280,7 +280,7 @@ Partial Public Class frm_FGEditor
         Next
         dtCalculatedResults.Clear()
 
-        Me.Text = "FG (File) Editor 1.4.0 / 03.09.26"
+        Me.Text = "FG (File) Editor " & sVersion
         lbl_CurrentlyOpenedXFGEFile.Text = "(XFGE): None"
         lbl_CurrentlyOpenedCSVFile.Text = "(CSV): None"
 

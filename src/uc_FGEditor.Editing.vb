@@ -119,7 +119,7 @@ Partial Public Class uc_FGEditor
             ctrl = CType(sender, Control)
 
             ' Check boxes keep their colour. Only the tab asterisk shows that they changed.
-            If (TypeOf (ctrl) Is CheckBox) = False Then ctrl.BackColor = Color.LightSalmon
+            If (TypeOf (ctrl) Is CheckBox) = False Then ctrl.BackColor = cColorBackChanged
             ShowAsterisk(True)
         End If
 
@@ -169,7 +169,7 @@ Partial Public Class uc_FGEditor
                 tbo_tFTFB.Enabled = False
                 btn_All_TakeoverFromPreviousTabPage.Enabled = True
                 btn_CalculateThisWaveformSegment.Enabled = True
-                tc.TabPages(iIndexTabPageCurrent).Text = "/"
+                tc.TabPages(iIndexTabPageCurrent).Text = csLinearRising
             Case 3 'Upper rising rounding
                 tbo_I_UpperLimit.Enabled = True
                 tbo_I_FlatValue.Enabled = False
@@ -215,7 +215,7 @@ Partial Public Class uc_FGEditor
                 tbo_tFTFB.Enabled = False
                 btn_All_TakeoverFromPreviousTabPage.Enabled = True
                 btn_CalculateThisWaveformSegment.Enabled = True
-                tc.TabPages(iIndexTabPageCurrent).Text = "\"
+                tc.TabPages(iIndexTabPageCurrent).Text = csLinearDownward
             Case 7 'Lower downward rounding
                 tbo_I_UpperLimit.Enabled = False
                 tbo_I_FlatValue.Enabled = False
@@ -519,7 +519,7 @@ Partial Public Class uc_FGEditor
             ' The start Yn is chosen by the tab text, which may carry the leading "*" added by
             ' ShowAsterisk. Flat segments take their start from the flat value, and all others
             ' take it from the lower limit.
-            If ucFGEditorCurrent.Text <> csLinearFlat And ucFGEditorCurrent.Text <> "*──" Then
+            If ucFGEditorCurrent.Text <> csLinearFlat And ucFGEditorCurrent.Text <> "*" & csLinearFlat Then
                 ' A non-numeric field only gets marked here. bRetVal stays True, so the
                 ' calculation still goes ahead.
                 If Double.TryParse(tbo_I_LowerLimit.Text, 0) = False Then
