@@ -19,7 +19,7 @@ Partial Public Class frm_FGEditor
         ' The handler is rerun to copy the new flag into every segment page.
         cbo_FGx_SelectedIndexChanged(sender, e) ' Variable bLDeterminationInTheMiddle has been changed
     End Sub
-    Private Sub evt_frmSettings_To_frmMain_To_frmSetup_VerboseWhileRunningSig2Dig(ByVal sender As Object, ByVal e As MyGenericEventArgs) Handles frm_Settings_evts.evt_frmSettings_To_frmFGEditor_VerboseWhileRunningSig2Dig
+    Private Sub evt_frmSettings_To_frmFGEditor_VerboseWhileRunningSig2Dig(ByVal sender As Object, ByVal e As MyGenericEventArgs) Handles frm_Settings_evts.evt_frmSettings_To_frmFGEditor_VerboseWhileRunningSig2Dig
         bVerboseWhileRunningSig2Dig = e.bBooleanArg
     End Sub
 #End Region

@@ -162,9 +162,9 @@ Partial Public Class frm_FGEditor
 
 
                 '______ I
-                Dim x As New Int16
-                x = Convert.ToInt16(slLineContent(0))
-                sI = x.ToString("X4")
+                Dim xI As New Int16
+                xI = Convert.ToInt16(slLineContent(0))
+                sI = xI.ToString("X4")
 
                 '______ N
                 Dim xN As New Int16
@@ -257,11 +257,11 @@ Partial Public Class frm_FGEditor
     Private Sub tsbmnu_GenPARFileDirect_Click(sender As Object, e As EventArgs) Handles tsb_GenPARFileDirect.Click, mnu_GenPARFileDirect.Click
         ' Generate [*.par] file directly from [*.pol]
         ' ____________________________________________________________________________
-        Dim iUpperCrestFactor As Double
-        Dim iLowerCrestFactor As Double
+        Dim dI_UpperLimit As Double
+        Dim dI_LowerLimit As Double
 
-        Dim iUpOffsVolt As Double
-        Dim iLoOffsVolt As Double
+        Dim dU_UpperLimit As Double
+        Dim dU_LowerLimit As Double
 
         ' Check, if there is something to save
         ' ____________________________________________________________________________
@@ -285,11 +285,11 @@ Partial Public Class frm_FGEditor
 
 
         ' Verify the global settings for voltage and offset from both Tabs: "Properties" and "Current and voltage limits"
-        ' And write them to the variables [iUpperCrestFactor] and [iLowerCrestFactor]
+        ' And write them to the variables [dI_UpperLimit], [dI_LowerLimit], [dU_UpperLimit] and [dU_LowerLimit]
         ' ____________________________________________________________________________
-        Dim bGetAndVerify As Boolean = GetAndVerifyUpperLowerLimits(iUpperCrestFactor, iLowerCrestFactor, iUpOffsVolt, iLoOffsVolt)
+        Dim bGetAndVerify As Boolean = GetAndVerifyUpperLowerLimits(dI_UpperLimit, dI_LowerLimit, dU_UpperLimit, dU_LowerLimit)
 
-        ' The crest factors and offsets filled here feed both POL files. On False, no dialog is
+        ' The current and voltage limits filled here feed both POL files. On False, no dialog is
         ' shown and nothing is written.
         If bGetAndVerify = False Then Exit Sub
 
@@ -303,7 +303,7 @@ Partial Public Class frm_FGEditor
 
         ' Collect values for [*.pol] files
         '____________________________________________________________________________
-        Dim bCollectRequiredDataForPOLFile As Boolean = CollectRequiredDataForPOLFile(lstFGEDataOut_I, lstFGEDataOut_U, iUpperCrestFactor, iLowerCrestFactor, iUpOffsVolt, iLoOffsVolt)
+        Dim bCollectRequiredDataForPOLFile As Boolean = CollectRequiredDataForPOLFile(lstFGEDataOut_I, lstFGEDataOut_U, dI_UpperLimit, dI_LowerLimit, dU_UpperLimit, dU_LowerLimit)
         If bCollectRequiredDataForPOLFile = False Then Exit Sub
 
 
@@ -312,8 +312,8 @@ Partial Public Class frm_FGEditor
         sPOLFilePathAndName_I = Path.GetDirectoryName(saveFileDialog.FileName) & "\temp.pol"
         Dim bWrite_POLFile = Write_POLFile_I(sPOLFilePathAndName_I, _
                                             lstFGEDataOut_I, _
-                                            iUpperCrestFactor, _
-                                            iLowerCrestFactor)
+                                            dI_UpperLimit, _
+                                            dI_LowerLimit)
         If bWrite_POLFile = True Then
             ' Write_POLFile_I is given temp.pol, but the file used and deleted from here on is
             ' temp_I.pol. The U file below follows the same pattern with _U.
@@ -322,8 +322,8 @@ Partial Public Class frm_FGEditor
             sPOLFilePathAndName_U = Path.GetDirectoryName(saveFileDialog.FileName) & "\temp.pol"
             bWrite_POLFile = Write_POLFile_U(sPOLFilePathAndName_U, _
                                                 lstFGEDataOut_U, _
-                                                iUpOffsVolt, _
-                                                iLoOffsVolt)
+                                                dU_UpperLimit, _
+                                                dU_LowerLimit)
 
             If bWrite_POLFile = True Then
                 sPOLFilePathAndName_U = sPOLFilePathAndName_U.Replace(".pol", "_U.pol")
@@ -376,10 +376,10 @@ Partial Public Class frm_FGEditor
     Private Sub tsbmnu_GenHEXFileDirect_Click(sender As Object, e As EventArgs) Handles tsb_GenHEXFileDirect.Click, mnu_GenHEXFileDirect.Click
         ' Generate [*.hex] file directly from [*.pol]
         ' ____________________________________________________________________________
-        Dim iUpperCrestFactor As Double
-        Dim iLowerCrestFactor As Double
-        Dim iUpOffsVolt As Double
-        Dim iLoOffsVolt As Double
+        Dim dI_UpperLimit As Double
+        Dim dI_LowerLimit As Double
+        Dim dU_UpperLimit As Double
+        Dim dU_LowerLimit As Double
 
         ' Define and set file save dialog
         ' ____________________________________________________________________________
@@ -399,7 +399,7 @@ Partial Public Class frm_FGEditor
 
         ' Collect values for [*.pol] files
         '____________________________________________________________________________
-        Dim bCollectRequiredDataForPOLFile As Boolean = CollectRequiredDataForPOLFile(lstFGEDataOut_I, lstFGEDataOut_U, iUpperCrestFactor, iLowerCrestFactor, iUpOffsVolt, iLoOffsVolt)
+        Dim bCollectRequiredDataForPOLFile As Boolean = CollectRequiredDataForPOLFile(lstFGEDataOut_I, lstFGEDataOut_U, dI_UpperLimit, dI_LowerLimit, dU_UpperLimit, dU_LowerLimit)
         If bCollectRequiredDataForPOLFile = False Then Exit Sub
 
 
@@ -408,16 +408,16 @@ Partial Public Class frm_FGEditor
         sPOLFilePathAndName_I = Path.GetDirectoryName(saveFileDialog.FileName) & "\temp.pol"
         Dim bWrite_POLFile = Write_POLFile_I(sPOLFilePathAndName_I, _
                                             lstFGEDataOut_I, _
-                                            iUpperCrestFactor, _
-                                            iLowerCrestFactor)
+                                            dI_UpperLimit, _
+                                            dI_LowerLimit)
         If bWrite_POLFile = True Then
             sPOLFilePathAndName_I = sPOLFilePathAndName_I.Replace(".pol", "_I.pol")
 
             sPOLFilePathAndName_U = Path.GetDirectoryName(saveFileDialog.FileName) & "\temp.pol"
             bWrite_POLFile = Write_POLFile_U(sPOLFilePathAndName_U, _
                                                 lstFGEDataOut_U, _
-                                                iUpOffsVolt, _
-                                                iLoOffsVolt)
+                                                dU_UpperLimit, _
+                                                dU_LowerLimit)
             If bWrite_POLFile = True Then
                 sPOLFilePathAndName_U = sPOLFilePathAndName_U.Replace(".pol", "_U.pol")
 

@@ -388,7 +388,7 @@ Partial Public Class frm_FGEditor
     ByVal pcTo As String _
   ) As String
 
-    Dim g_comm_cSegment1 As String = System.IO.Path.DirectorySeparatorChar
+    Dim cSeparator As Char = System.IO.Path.DirectorySeparatorChar
 
     'get the directories of both paths (from and output)
     Dim strFromDir As String = pcFrom
@@ -412,7 +412,7 @@ Partial Public Class frm_FGEditor
 
         'Now get a string array of each of the paths
         'path components
-        Dim chrarSomeSeparator() As Char = {CChar(g_comm_cSegment1)}
+        Dim chrarSeparator() As Char = {cSeparator}
 
         'Make sure we have just directory info and strip off any file information
         Dim strFromDirOnly As String = _
@@ -433,8 +433,8 @@ Partial Public Class frm_FGEditor
         Dim strToFileName As String = _
           If(System.IO.Path.GetFileName(strToDir) Is Nothing, "", System.IO.Path.GetFileName(strToDir))
 
-        Dim astrFromDirComponents() As String = strFromDirOnly.Split(chrarSomeSeparator)
-        Dim astrToDirComponents() As String = strToDirOnly.Split(chrarSomeSeparator)
+        Dim astrFromDirComponents() As String = strFromDirOnly.Split(chrarSeparator)
+        Dim astrToDirComponents() As String = strToDirOnly.Split(chrarSeparator)
 
         'for our loops
         Dim intFromIdx As Integer
@@ -477,7 +477,7 @@ Partial Public Class frm_FGEditor
         For intCount = intFromIdx To intToArrayLen - 1 Step 1
           ' An empty component marks the trailing separator of a root path and ends the list.
           If astrToDirComponents(intCount).Length <= 0 Then Exit For
-          strRelativeToPath += astrToDirComponents(intCount) & g_comm_cSegment1
+          strRelativeToPath += astrToDirComponents(intCount) & cSeparator
         Next
 
         ' Each unshared component left in the source directory adds one "..\". Example: from
@@ -492,7 +492,7 @@ Partial Public Class frm_FGEditor
 
           While iRelativeToLength > 0
 
-            strRelativeToPath = ".." & g_comm_cSegment1 & strRelativeToPath
+            strRelativeToPath = ".." & cSeparator & strRelativeToPath
             iRelativeToLength -= 1
 
           End While
@@ -937,7 +937,7 @@ Partial Public Class frm_FGEditor
   Private Function Write_POLFile_U( _
     ByVal sOutput_POLFilePathAndName As String, _
     ByVal lst_Polynominal_Factors_U As List(Of strct_lstOfEntries), _
-    ByVal dI_UpperLimit As Double, ByVal dI_LowerLimit As Double _
+    ByVal dU_UpperLimit As Double, ByVal dU_LowerLimit As Double _
   ) As Boolean
 
     sOutput_POLFilePathAndName = System.IO.Path.ChangeExtension(sOutput_POLFilePathAndName, System.IO.Path.GetExtension(sOutput_POLFilePathAndName).ToLowerInvariant)
@@ -956,8 +956,8 @@ Partial Public Class frm_FGEditor
 
     Try
 
-      outputfile.WriteLine("Lower limit : " & dI_LowerLimit.ToString("F5", culturInfo.NumberFormat))
-      outputfile.WriteLine("Upper limit : " & dI_UpperLimit.ToString("F5", culturInfo.NumberFormat))
+      outputfile.WriteLine("Lower limit : " & dU_LowerLimit.ToString("F5", culturInfo.NumberFormat))
+      outputfile.WriteLine("Upper limit : " & dU_UpperLimit.ToString("F5", culturInfo.NumberFormat))
       outputfile.WriteLine("[")
 
       For iCounter As Int32 = 0 To lst_Polynominal_Factors_U.Count - 1

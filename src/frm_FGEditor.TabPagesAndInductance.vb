@@ -73,8 +73,8 @@ Partial Public Class frm_FGEditor
                 TryCast(sender, uc_FGEditor).plstPolynomialCoefficients = tplCoefficientsAndExponents
             End If
         End If
-        Double.TryParse(tbo_kdd.Text, TryCast(sender, uc_FGEditor).pdKffd)
-        Double.TryParse(tbo_kpp.Text, TryCast(sender, uc_FGEditor).pdKffp)
+        Double.TryParse(tbo_kdd.Text, TryCast(sender, uc_FGEditor).pdKdd)
+        Double.TryParse(tbo_kpp.Text, TryCast(sender, uc_FGEditor).pdKpp)
         TryCast(sender, uc_FGEditor).pdStepWidthDependingOnTimeIntervalForSimulationInSeconds = dStepWidthDependingOnTimeIntervalForSimulationInSeconds
         TryCast(sender, uc_FGEditor).pdMaxIntervalLengthInMilliSeconds = dFGMaxIntervalLengthInMilliSeconds
         TryCast(sender, uc_FGEditor).pdMaximumPolynomialTimeDurationInSeconds = dMaximumPolynomialTimeDurationInSeconds
@@ -202,7 +202,7 @@ Partial Public Class frm_FGEditor
             'Save the Namen, because we then then have to call the clean-up function of the DataGridViews
             sRemoved = tc_WaveformSegments.TabPages(k).Name
             ' Single throws unless the page holds exactly one uc_FGEditor.
-            Dim tb As uc_FGEditor = tc_WaveformSegments.SelectedTab.Controls.OfType(Of uc_FGEditor).Single()
+            Dim uc As uc_FGEditor = tc_WaveformSegments.SelectedTab.Controls.OfType(Of uc_FGEditor).Single()
 
             'Check if this is in changed-State and can be saved !
             If tc_WaveformSegments.TabPages(k).Text.IndexOf("*") >= 0 Then
@@ -225,11 +225,11 @@ Partial Public Class frm_FGEditor
 
 
             'Unbind Events
-            RemoveHandler tb.evt_UserChangedControlSettings, AddressOf Me.SetRemoveAsteriskInFormTitel
+            RemoveHandler uc.evt_UserChangedControlSettings, AddressOf Me.SetRemoveAsteriskInFormTitel
             ' The handlers are detached before disposal, so the form keeps no reference to the
             ' removed control.
-            RemoveHandler tb.evt_GetImportantDataFromMainForm, AddressOf Me.SendImportantDataFromMainFormToUserControl
-            tb.Dispose()
+            RemoveHandler uc.evt_GetImportantDataFromMainForm, AddressOf Me.SendImportantDataFromMainFormToUserControl
+            uc.Dispose()
 
             'Remove the userControl from the TabPage                
             tc_WaveformSegments.TabPages.RemoveAt(k)
@@ -260,10 +260,10 @@ Partial Public Class frm_FGEditor
         If tc_WaveformSegments.SelectedIndex > 0 Then
             Dim tp As TabPage = tc_WaveformSegments.SelectedTab
             Dim k As Integer = tc_WaveformSegments.TabPages.IndexOf(tc_WaveformSegments.SelectedTab)
-            Dim dgv As uc_FGEditor = lstTabPages(k)
+            Dim uc As uc_FGEditor = lstTabPages(k)
             ' Tab and control are moved in lockstep to keep the two lists parallel.
             tc_WaveformSegments.TabPages.RemoveAt(k) : tc_WaveformSegments.TabPages.Insert(k - 1, tp)
-            lstTabPages.RemoveAt(k) : lstTabPages.Insert(k - 1, dgv)
+            lstTabPages.RemoveAt(k) : lstTabPages.Insert(k - 1, uc)
             tc_WaveformSegments.SelectedIndex = k - 1
 
             SetRemoveAsteriskInFormTitel(Me, New MyGenericEventArgs(True))
@@ -274,9 +274,9 @@ Partial Public Class frm_FGEditor
         If tc_WaveformSegments.SelectedIndex < tc_WaveformSegments.TabPages.Count - 1 Then
             Dim tp As TabPage = tc_WaveformSegments.SelectedTab
             Dim k As Integer = tc_WaveformSegments.TabPages.IndexOf(tc_WaveformSegments.SelectedTab)
-            Dim dgv As uc_FGEditor = lstTabPages(k)
+            Dim uc As uc_FGEditor = lstTabPages(k)
             tc_WaveformSegments.TabPages.Remove(tc_WaveformSegments.SelectedTab) : tc_WaveformSegments.TabPages.Insert(k + 1, tp)
-            lstTabPages.RemoveAt(k) : lstTabPages.Insert(k + 1, dgv)
+            lstTabPages.RemoveAt(k) : lstTabPages.Insert(k + 1, uc)
             tc_WaveformSegments.SelectedIndex = k + 1
 
             SetRemoveAsteriskInFormTitel(Me, New MyGenericEventArgs(True))

@@ -51,9 +51,9 @@ Partial Public Class frm_FGEditor
             If tplCoefficientsAndExponents IsNot Nothing AndAlso tplCoefficientsAndExponents.Item1.Count > 0 Then
                 lstTabPages(i).plstPolynomialCoefficients = tplCoefficientsAndExponents
             End If
-            ' tbo_kdd feeds pdKffd and tbo_kpp feeds pdKffp. Unparsable text gives 0.
-            Double.TryParse(tbo_kdd.Text, lstTabPages(i).pdKffd)
-            Double.TryParse(tbo_kpp.Text, lstTabPages(i).pdKffp)
+            ' tbo_kdd feeds pdKdd and tbo_kpp feeds pdKpp. Unparsable text gives 0.
+            Double.TryParse(tbo_kdd.Text, lstTabPages(i).pdKdd)
+            Double.TryParse(tbo_kpp.Text, lstTabPages(i).pdKpp)
 
             dtSingleCalculationOuput_Trace = lstTabPages(i).StartCalculation(Me, EventArgs.Empty)
 
@@ -448,13 +448,13 @@ Partial Public Class frm_FGEditor
                                         ' FileNameAndPath element is taken as a table reference.
                                         bFileRefToRatioTableGiven = True
                                     ElseIf strXMLReaderCurrentElementValue.StartsWith("FileNameAndPath") And bFileRefToRatioTableGiven Then
-                                        Dim sFNTableCKFFile As String = .ReadElementContentAsString
-                                        Dim sInputString = "The XFGE configuration file contains a reference to an I/L ratio table:" & vbCrLf & sFNTableCKFFile & vbCrLf & "Should this be opened additionally?"
+                                        Dim sFNTableCSVFile As String = .ReadElementContentAsString
+                                        Dim sInputString = "The XFGE configuration file contains a reference to an I/L ratio table:" & vbCrLf & sFNTableCSVFile & vbCrLf & "Should this be opened additionally?"
                                         If ShowMessage.ShowMessage.ShowMsg(sInputString, ShowMessage.ShowMsgButtons.YesNo, "Open referenced I/L ratio table?", ShowMessage.ShowMsgImage.Question) = DialogResult.Yes Then
                                             'the referenced file name is relative to the folder of the current XFGE file: join the XFGE folder with the file name read from the file
-                                            sFNTableCKFFile = Path.GetFullPath(Path.Combine(System.IO.Path.GetDirectoryName(sXFGEFilePathAndName), sFNTableCKFFile))
+                                            sFNTableCSVFile = Path.GetFullPath(Path.Combine(System.IO.Path.GetDirectoryName(sXFGEFilePathAndName), sFNTableCSVFile))
 
-                                            Open_CSVFile(sFNTableCKFFile)
+                                            Open_CSVFile(sFNTableCSVFile)
                                         End If
                                     End If
                                 End With

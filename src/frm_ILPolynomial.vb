@@ -460,23 +460,23 @@ Public Class frm_ILPolynomial
     End Sub
 
 
-    Private Function CurveFunction(ByVal _sCcoeffs As List(Of Double), ByVal _sglX As Double) As Double
+    Private Function CurveFunction(ByVal _lstCoeffs As List(Of Double), ByVal _dX As Double) As Double
         Dim dblCurve1 As Double = 0.0
         Dim dWx As Double = 1.0
 
         ' i starting at 0 to the Degree. just add the coeff to Wx, and add that up here
-        For cnt As Integer = 0 To (_sCcoeffs.Count - 1) ' 0 To _iDegree
-            dblCurve1 += dWx * _sCcoeffs(cnt)
-            dWx *= _sglX
+        For cnt As Integer = 0 To (_lstCoeffs.Count - 1) ' 0 To _iDegree
+            dblCurve1 += dWx * _lstCoeffs(cnt)
+            dWx *= _dX
         Next
 
         Return dblCurve1
     End Function
 
-    Private Function ErrorSquared(ByVal points As List(Of PointF), ByVal _sCcoeffs As List(Of Double)) As Double
+    Private Function ErrorSquared(ByVal points As List(Of PointF), ByVal _lstCoeffs As List(Of Double)) As Double
         Dim dError2 As Double = 0.0
         For Each p In points
-            Dim dError As Double = p.Y - CurveFunction(_sCcoeffs, p.X)
+            Dim dError As Double = p.Y - CurveFunction(_lstCoeffs, p.X)
             dError2 += dError * dError
         Next p
         Return dError2
@@ -510,26 +510,26 @@ Public Class frm_ILPolynomial
     ''' Gauss-Jordan elimination on an N x (N + 1) augmented matrix, changed in place. Rows are
     ''' swapped only when a pivot is exactly 0.
     ''' </summary>
-    Private Function GaussianElimination(ByVal _sCcoeffs As Double(,)) As Double()
+    Private Function GaussianElimination(ByVal _dMatrix As Double(,)) As Double()
 
-        ' Gaussian Elimination on _sCcoeffs, an N x (N + 1) array.
-        ' Upper bound of _sCcoeffs.
+        ' Gaussian Elimination on _dMatrix, an N x (N + 1) array.
+        ' Upper bound of _dMatrix.
         ' this is going to throw an exception if there is no unique solution for the equations 
-        Dim ubound = _sCcoeffs.GetUpperBound(0)
-        Dim ubound1 As Integer = _sCcoeffs.GetUpperBound(1)
+        Dim ubound = _dMatrix.GetUpperBound(0)
+        Dim ubound1 As Integer = _dMatrix.GetUpperBound(1)
 
         ' % Make the elements of column i below the diagonal 0. 
         For i As Integer = 0 To ubound
             ' % If the diagonal element is 0, swap row i with
             ' % the next row that has a non-zero value in this column.
-            If _sCcoeffs(i, i) = 0.0 Then
+            If _dMatrix(i, i) = 0.0 Then
                 For k As Integer = i + 1 To ubound
-                    If _sCcoeffs(k, i) <> 0.0 Then
+                    If _dMatrix(k, i) <> 0.0 Then
                         ' % Swap.
                         For j As Integer = i To ubound1
-                            Dim temp As Double = _sCcoeffs(i, j)
-                            _sCcoeffs(i, j) = _sCcoeffs(k, j)
-                            _sCcoeffs(k, j) = temp
+                            Dim temp As Double = _dMatrix(i, j)
+                            _dMatrix(i, j) = _dMatrix(k, j)
+                            _dMatrix(k, j) = temp
                         Next j
                         ' % Break out of the For loop.
                         Exit For
@@ -538,23 +538,23 @@ Public Class frm_ILPolynomial
             End If
 
             ' % Scale to make the diagonal element 1.
-            Dim divisor As Double = _sCcoeffs(i, i)
+            Dim divisor As Double = _dMatrix(i, i)
             ' Reached when no row at or below i has a non-zero entry in column i. This can happen
             ' when there are fewer distinct X values than degree + 1.
             If divisor = 0.0 Then
-                Throw New ArithmeticException(String.Format("There is no unique solution for these points.", _sCcoeffs.GetUpperBound(0) - 1))
+                Throw New ArithmeticException(String.Format("There is no unique solution for these points.", _dMatrix.GetUpperBound(0) - 1))
             End If
 
             For j As Integer = i To ubound1
-                _sCcoeffs(i, j) /= divisor
+                _dMatrix(i, j) /= divisor
             Next j
 
             ' % Make the other entries in column i 0.
             For j As Integer = 0 To ubound
                 If j <> i Then
-                    Dim factor As Double = _sCcoeffs(j, i)
+                    Dim factor As Double = _dMatrix(j, i)
                     For k As Integer = 0 To ubound1
-                        _sCcoeffs(j, k) -= _sCcoeffs(i, k) * factor
+                        _dMatrix(j, k) -= _dMatrix(i, k) * factor
                     Next k
                 End If
             Next j
@@ -564,7 +564,7 @@ Public Class frm_ILPolynomial
         ' % the solutions from the last column.
         Dim results(0 To ubound) As Double
         For i As Integer = 0 To ubound
-            results(i) = _sCcoeffs(i, ubound1)
+            results(i) = _dMatrix(i, ubound1)
         Next i
 
         Return results

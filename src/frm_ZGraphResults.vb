@@ -512,9 +512,9 @@ Public Class frm_ZGraphResults
 
     Private Sub tc_dgv_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tc_dgv.SelectedIndexChanged
         Dim iSegNr As Integer = tc_dgv.SelectedIndex
-        Dim rowDGV As New DataGridView
+        Dim segmentDGV As New DataGridView
 
-        rowDGV = Nothing
+        segmentDGV = Nothing
 
         For Each _c As Control In Me.Controls
 
@@ -526,22 +526,22 @@ Public Class frm_ZGraphResults
                     If TypeOf _tab Is TabPage AndAlso Convert.ToBoolean(_tab.Text.Contains("seg_" & CStr(iSegNr))) Then
                         For Each _obj As Control In _tab.Controls
                             If TypeOf _obj Is DataGridView Then
-                                rowDGV = _obj
+                                segmentDGV = _obj
                                 Exit For
                             End If
                         Next
                     End If
-                    If rowDGV IsNot Nothing Then Exit For
+                    If segmentDGV IsNot Nothing Then Exit For
                 Next
             End If
-            If rowDGV IsNot Nothing Then Exit For
+            If segmentDGV IsNot Nothing Then Exit For
         Next
 
-        If rowDGV IsNot Nothing Then
+        If segmentDGV IsNot Nothing Then
             ' The box spans the time column (cell 1) from the first row to the last, so the grid
             ' must hold at least one row.
-            Dim xmin As Double = Convert.ToDouble(rowDGV.Rows(0).Cells(1).Value)
-            Dim xmax As Double = Convert.ToDouble(rowDGV.Rows(rowDGV.Rows.Count - 1).Cells(1).Value)
+            Dim xmin As Double = Convert.ToDouble(segmentDGV.Rows(0).Cells(1).Value)
+            Dim xmax As Double = Convert.ToDouble(segmentDGV.Rows(segmentDGV.Rows.Count - 1).Cells(1).Value)
             DrawBoxObj(xmin, xmax)
         End If
 

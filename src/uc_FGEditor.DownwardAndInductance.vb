@@ -315,13 +315,13 @@ Partial Public Class uc_FGEditor
                             If row(column) IsNot Nothing And Not row(column).ToString Is String.Empty AndAlso
                                 Double.TryParse(row(column).ToString, dIFromTable) AndAlso dIFromTable >= dI Then
 
-                                Dim dIndex As Integer = row.Table.Rows.IndexOf(row)
-                                If dIndex > 0 Then
-                                    Double.TryParse(dt_L.Rows(dIndex - 1).Item(1).ToString, dLResultFromPolynomial)
-                                    Return dLResultFromPolynomial
+                                Dim iIndex As Integer = row.Table.Rows.IndexOf(row)
+                                If iIndex > 0 Then
+                                    Double.TryParse(dt_L.Rows(iIndex - 1).Item(1).ToString, dLResultFromTable)
+                                    Return dLResultFromTable
                                 Else
-                                    Double.TryParse(dt_L.Rows(dIndex).Item(1).ToString, dLResultFromPolynomial)
-                                    Return dLResultFromPolynomial
+                                    Double.TryParse(dt_L.Rows(iIndex).Item(1).ToString, dLResultFromTable)
+                                    Return dLResultFromTable
                                 End If
                             End If
                         End If
@@ -333,18 +333,18 @@ Partial Public Class uc_FGEditor
                         If column.ColumnName = dt_L.Columns(0).ColumnName Then
                             If Row(column) IsNot Nothing And Not Row(column).ToString Is String.Empty AndAlso
                             Double.TryParse(Row(column).ToString, dIFromTable) AndAlso dIFromTable >= dI Then
-                                Dim dLineIndex As Integer = Row.Table.Rows.IndexOf(Row)
-                                Double.TryParse(dt_L.Rows(dLineIndex).Item(1).ToString, dLResultFromTable)
-                                If dLineIndex > 0 Then
-                                    dIFromPrevLine = CDbl(dt_L.Rows(dLineIndex - 1).Item(0))
+                                Dim iLineIndex As Integer = Row.Table.Rows.IndexOf(Row)
+                                Double.TryParse(dt_L.Rows(iLineIndex).Item(1).ToString, dLResultFromTable)
+                                If iLineIndex > 0 Then
+                                    dIFromPrevLine = CDbl(dt_L.Rows(iLineIndex - 1).Item(0))
 
                                     If dI - dIFromPrevLine < dIFromTable - dI Then
-                                        If dt_L.Rows((dLineIndex - 1)).Item(1) IsNot Nothing And Not dt_L.Rows((dLineIndex - 1)).Item(1).ToString Is String.Empty Then
-                                            Double.TryParse(dt_L.Rows(dLineIndex - 1).Item(1).ToString, dLResultFromTable)
+                                        If dt_L.Rows((iLineIndex - 1)).Item(1) IsNot Nothing And Not dt_L.Rows((iLineIndex - 1)).Item(1).ToString Is String.Empty Then
+                                            Double.TryParse(dt_L.Rows(iLineIndex - 1).Item(1).ToString, dLResultFromTable)
                                         End If
                                     Else
-                                        If dt_L.Rows(dLineIndex).Item(1) IsNot Nothing And Not dt_L.Rows(dLineIndex).Item(1).ToString Is String.Empty Then
-                                            Double.TryParse(dt_L.Rows(dLineIndex).Item(1).ToString, dLResultFromTable)
+                                        If dt_L.Rows(iLineIndex).Item(1) IsNot Nothing And Not dt_L.Rows(iLineIndex).Item(1).ToString Is String.Empty Then
+                                            Double.TryParse(dt_L.Rows(iLineIndex).Item(1).ToString, dLResultFromTable)
                                         End If
                                     End If
                                 End If
@@ -379,12 +379,12 @@ Partial Public Class uc_FGEditor
         Else
             'li = [a4, a3, a2, a1, a0], 
             'L(i) = a4 * (i^4) + a3 * (i^3) + ... + a0 
-            For sng = 0 To tplCoefficientsAndExponents.Item1.Count - 1
+            For iTerm = 0 To tplCoefficientsAndExponents.Item1.Count - 1
                 ' Item2 holds the power of each coefficient. Example: [0.0005, 0.01] with powers
                 ' [2, 0] at dI = 6 gives 0.018 + 0.01 = 0.028.
-                Dim dExponent As Double = tplCoefficientsAndExponents.Item2(sng)
+                Dim dExponent As Double = tplCoefficientsAndExponents.Item2(iTerm)
                 Dim dValue As Double = dI ^ dExponent
-                Dim dResult As Double = tplCoefficientsAndExponents.Item1(sng) * dValue
+                Dim dResult As Double = tplCoefficientsAndExponents.Item1(iTerm) * dValue
                 dLResultFromPolynomial += dResult
             Next
             Return dLResultFromPolynomial

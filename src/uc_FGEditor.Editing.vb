@@ -254,16 +254,16 @@ Partial Public Class uc_FGEditor
 
     Private Sub Calculate_k()
         Dim s As String
-        Dim [iN] As Double
+        Dim dtround As Double
         Dim d As Double = 0
         Dim bTryParse As Boolean
 
         If (bCurrentlyLoadingFile = False) Then
             s = tbo_di_dt.Text
             bTryParse = Double.TryParse(s, d)
-            bTryParse = bTryParse And Double.TryParse(tbo_tround.Text, [iN])
+            bTryParse = bTryParse And Double.TryParse(tbo_tround.Text, dtround)
             If bTryParse Then
-                If [iN] <> 0 Then 
+                If dtround <> 0 Then 
                    ' tround is entered in milliseconds. The example di_dt = 100 and tround = 10 ms
                    ' gives k = 100 / (2 * 0.01) = 5000.
                    lbl_k_Result.Text = (CDbl(tbo_di_dt.Text) / (2 * (CDbl(tbo_tround.Text) * 0.001))).ToString
@@ -280,16 +280,16 @@ Partial Public Class uc_FGEditor
 
     Private Sub Calculate_B()
         Dim s As String
-        Dim [iN] As Double
+        Dim dtround As Double
         Dim d As Double = 0
         Dim bTryParse As Boolean
 
         If (bCurrentlyLoadingFile = False) Then
             s = lbl_k_Result.Text
             bTryParse = Double.TryParse(s, d)
-            bTryParse = bTryParse And Double.TryParse(tbo_tround.Text, [iN])
+            bTryParse = bTryParse And Double.TryParse(tbo_tround.Text, dtround)
             If bTryParse Then
-                If [iN] <> 0 Then
+                If dtround <> 0 Then
                     ' B = k * tround², with tround in seconds. With k = 5000 and tround = 10 ms, B
                     ' = 5000 * 0.0001 = 0.5, which is di_dt * tround / 2.
                     lbl_B_Result.Text = (CDbl(lbl_k_Result.Text) * (CDbl(tbo_tround.text) * 0.001) ^ 2).ToString
@@ -316,16 +316,16 @@ Partial Public Class uc_FGEditor
                 ' "tramp" placeholder, so the function then returns False.
                 If (Double.TryParse(tbo_I_UpperLimit.Text, 0) And Double.TryParse(tbo_di_dt.Text, 0) And Double.TryParse(tbo_I_LowerLimit.Text, 0) And Double.TryParse(tbo_tround.Text, 0)) And (cbo_WaveformSegmentType.SelectedIndex = 2 Or cbo_WaveformSegmentType.SelectedIndex = 6) Then
                     Dim dDeltaI As Double
-                    Dim diind As Double
+                    Dim ddi_dt As Double
                     Dim dTr As Double
-                    Dim iNr As Double
+                    Dim tRound_InSec As Double
 
                     dDeltaI = Abs(CDbl(tbo_I_UpperLimit.Text) - CDbl(tbo_I_LowerLimit.Text))
-                    diind = CDbl(tbo_di_dt.Text)
+                    ddi_dt = CDbl(tbo_di_dt.Text)
 
                     'First the rising time of the linear rising is determined.
-                    dTr = dDeltaI / diind
-                    iNr = CDbl(tbo_tround.Text) / 1000
+                    dTr = dDeltaI / ddi_dt
+                    tRound_InSec = CDbl(tbo_tround.Text) / 1000
                     If double.IsNaN(dTr) Then
                         lbl_tramp_Result.Text = "tramp"
                     Else
@@ -334,8 +334,8 @@ Partial Public Class uc_FGEditor
                             ' Each rounding shortens the ramp by half of tround. The example upper
                             ' 10, lower 0 and di_dt 100 gives dTr = 0.1 s. With tround = 20 ms,
                             ' one rounding gives 0.09 s and two give 0.08 s.
-                            Case 1 : lbl_tramp_Result.Text = (dTr - iNr / 2).ToString
-                            Case 2 : lbl_tramp_Result.Text = (dTr - iNr).ToString
+                            Case 1 : lbl_tramp_Result.Text = (dTr - tRound_InSec / 2).ToString
+                            Case 2 : lbl_tramp_Result.Text = (dTr - tRound_InSec).ToString
                             Case Else : lbl_tramp_Result.Text = "tramp"
                         End Select
                     End If
@@ -507,10 +507,10 @@ Partial Public Class uc_FGEditor
                 bRetVal = False
             End If
         Else
-            Dim ucFGEditorCurrent As TabPage
+            Dim tpCurrent As TabPage
 
     '---------------------------------------------- Here is Page TabPage 0 -----------------------------
-            ucFGEditorCurrent = tc.TabPages(iSelectedIndexOld)
+            tpCurrent = tc.TabPages(iSelectedIndexOld)
 
             ' The first segment always starts at Xn = 0.
             lbl_XnFromPreviousWaveformSegment_Result.Text = "0"
@@ -519,7 +519,7 @@ Partial Public Class uc_FGEditor
             ' The start Yn is chosen by the tab text, which may carry the leading "*" added by
             ' ShowAsterisk. Flat segments take their start from the flat value, and all others
             ' take it from the lower limit.
-            If ucFGEditorCurrent.Text <> csLinearFlat And ucFGEditorCurrent.Text <> "*" & csLinearFlat Then
+            If tpCurrent.Text <> csLinearFlat And tpCurrent.Text <> "*" & csLinearFlat Then
                 ' A non-numeric field only gets marked here. bRetVal stays True, so the
                 ' calculation still goes ahead.
                 If Double.TryParse(tbo_I_LowerLimit.Text, 0) = False Then
@@ -691,7 +691,7 @@ Partial Public Class uc_FGEditor
     End Sub
 
 
-    Private Sub chk_troundWithinTheGrid_CheckedChanged( ByVal sender As System.Object, ByVal e As System.EventArgs ) Handles chk_StayWithinTheGrid.CheckedChanged
+    Private Sub chk_StayWithinTheGrid_CheckedChanged( ByVal sender As System.Object, ByVal e As System.EventArgs ) Handles chk_StayWithinTheGrid.CheckedChanged
         ' The grid option changes what counts as an admissible rounding time, so the current
         ' tround is checked again.
         CheckAdmissibilityOfRoundingTime(tbo_tround)

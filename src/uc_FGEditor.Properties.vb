@@ -198,7 +198,7 @@ Partial Public Class uc_FGEditor
 
             Dim iTabPageIndex As Integer = GetParentTabPageIndex()
 
-            Dim pdYAFromPreviousWaveformSegment As Double = 0.0
+            Dim dYA As Double = 0.0
 
             If iTabPageIndex = 0 Then
                 If tbo_I_UpperLimit.Enabled = True And tbo_I_LowerLimit.Enabled = False Then
@@ -207,22 +207,22 @@ Partial Public Class uc_FGEditor
                     If Double.TryParse(tbo_I_UpperLimit.Text, 0.0) = False Then
                         TextBoxDoesNotContainNumericValue(tbo_I_UpperLimit)
                     Else
-                        pdYAFromPreviousWaveformSegment = Convert.ToDouble(tbo_I_UpperLimit.Text)
+                        dYA = Convert.ToDouble(tbo_I_UpperLimit.Text)
                     End If
                 ElseIf tbo_I_UpperLimit.Enabled = False And tbo_I_LowerLimit.Enabled = True Then
                     If Double.TryParse(tbo_I_LowerLimit.Text, 0.0) = False Then
                         TextBoxDoesNotContainNumericValue(tbo_I_LowerLimit)
                     Else
-                        pdYAFromPreviousWaveformSegment = Convert.ToDouble(tbo_I_LowerLimit.Text)
+                        dYA = Convert.ToDouble(tbo_I_LowerLimit.Text)
                     End If
                 Else
-                    pdYAFromPreviousWaveformSegment = dYAFromPreviousWaveformSegment
+                    dYA = dYAFromPreviousWaveformSegment
                 End If
             Else
-                pdYAFromPreviousWaveformSegment = dYAFromPreviousWaveformSegment
+                dYA = dYAFromPreviousWaveformSegment
             End If
 
-            Return pdYAFromPreviousWaveformSegment
+            Return dYA
 
         End Get
         Set(value As Double)
@@ -331,7 +331,7 @@ Partial Public Class uc_FGEditor
         End Set
     End Property
 
-    Friend Property pdKffd As Double
+    Friend Property pdKdd As Double
         Get
             Return dKdd
         End Get
@@ -343,7 +343,7 @@ Partial Public Class uc_FGEditor
         End Set
     End Property
 
-    Friend Property pdKffp As Double
+    Friend Property pdKpp As Double
         Get
             Return dKpp
         End Get
