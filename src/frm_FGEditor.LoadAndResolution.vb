@@ -395,10 +395,8 @@ Partial Public Class frm_FGEditor
     Private Sub SetRemoveAsteriskInFormTitel(sender As Object, e As MyGenericEventArgs)
         ' Titles change only after the form is shown and while no file is loading and no controls
         ' are being initialized. Programmatic fills therefore do not mark the form as changed.
-        Dim bSet As Boolean
-        bSet = e.bBooleanArg
         If bFormCompletelyLoaded = True And bCurrentlyLoadingFile = False And bInitAllControls = False Then
-            If bSet Then
+            If e.bBooleanArg Then
                 If Text.IndexOf("*") < 0 Then
                     Text = "*" & Text
                 End If

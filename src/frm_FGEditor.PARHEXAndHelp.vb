@@ -113,7 +113,6 @@ Partial Public Class frm_FGEditor
         Dim openFileDialog As New System.Windows.Forms.OpenFileDialog
 
         Dim sFGFPathAndName_PAR As String = String.Empty
-        Dim sFGFPathAndName_HEX As String = String.Empty
 
         openFileDialog.InitialDirectory = SetGetPARFilePathMaybeGenerateFolder()
         openFileDialog.Filter = ".PAR files (*.par)|*.par|All files (*.*)|*.*"
@@ -149,8 +148,6 @@ Partial Public Class frm_FGEditor
             ' Empty lines produce no record and do not advance the address.
             If sLine_PARfile <> String.Empty Then
 
-
-                Dim sProcessedLine As String = String.Empty
 
                 ' read from [*.par] file
                 '______________________________________________________________________________________________________
@@ -286,12 +283,10 @@ Partial Public Class frm_FGEditor
 
         ' Verify the global settings for voltage and offset from both Tabs: "Properties" and "Current and voltage limits"
         ' And write them to the variables [dI_UpperLimit], [dI_LowerLimit], [dU_UpperLimit] and [dU_LowerLimit]
-        ' ____________________________________________________________________________
-        Dim bGetAndVerify As Boolean = GetAndVerifyUpperLowerLimits(dI_UpperLimit, dI_LowerLimit, dU_UpperLimit, dU_LowerLimit)
-
         ' The current and voltage limits filled here feed both POL files. On False, no dialog is
         ' shown and nothing is written.
-        If bGetAndVerify = False Then Exit Sub
+        ' ____________________________________________________________________________
+        If GetAndVerifyUpperLowerLimits(dI_UpperLimit, dI_LowerLimit, dU_UpperLimit, dU_LowerLimit) = False Then Exit Sub
 
         ' ____________________________________________________________________________
         saveFileDialog.InitialDirectory = SetGetPARFilePathMaybeGenerateFolder()
@@ -303,8 +298,7 @@ Partial Public Class frm_FGEditor
 
         ' Collect values for [*.pol] files
         '____________________________________________________________________________
-        Dim bCollectRequiredDataForPOLFile As Boolean = CollectRequiredDataForPOLFile(lstFGEDataOut_I, lstFGEDataOut_U, dI_UpperLimit, dI_LowerLimit, dU_UpperLimit, dU_LowerLimit)
-        If bCollectRequiredDataForPOLFile = False Then Exit Sub
+        If CollectRequiredDataForPOLFile(lstFGEDataOut_I, lstFGEDataOut_U, dI_UpperLimit, dI_LowerLimit, dU_UpperLimit, dU_LowerLimit) = False Then Exit Sub
 
 
         ' Writes the [*.pol]file
@@ -399,8 +393,7 @@ Partial Public Class frm_FGEditor
 
         ' Collect values for [*.pol] files
         '____________________________________________________________________________
-        Dim bCollectRequiredDataForPOLFile As Boolean = CollectRequiredDataForPOLFile(lstFGEDataOut_I, lstFGEDataOut_U, dI_UpperLimit, dI_LowerLimit, dU_UpperLimit, dU_LowerLimit)
-        If bCollectRequiredDataForPOLFile = False Then Exit Sub
+        If CollectRequiredDataForPOLFile(lstFGEDataOut_I, lstFGEDataOut_U, dI_UpperLimit, dI_LowerLimit, dU_UpperLimit, dU_LowerLimit) = False Then Exit Sub
 
 
         ' Writes the [*.pol]file

@@ -123,12 +123,6 @@ Partial Public Class frm_FGEditor
     ' end.
     If msgBoxResult <> DialogResult.Cancel Then
 
-      '...Einstellungen der XmlWriter
-      Dim Xmlsettings As XmlWriterSettings = New XmlWriterSettings()
-
-      '...Indent = Struktur des Dokuments
-      Xmlsettings.Indent = True
-
       '... Neuen XmlTextWriter erzeugen:
       'Ausgabedatei, Encoding, Einstellungen
       writer = New XmlTextWriter(sXFGEFilePathAndName, encoding)
@@ -623,8 +617,6 @@ Partial Public Class frm_FGEditor
     ) Then
 
       Dim sfd As New SaveFileDialog
-      Dim sOutput_POLFilePathAndName As String = String.Empty
-      Dim sPolynomialComment As String = String.Empty
 
       sfd.InitialDirectory = SetGetPOLFilePathMaybeGenerateFolder()
       sfd.Filter = ".POL files (*.pol)|*.pol|All files (*.*)|*.*"
@@ -798,9 +790,7 @@ Partial Public Class frm_FGEditor
       '...Links des POL-Fgens zusammensuchen aus den einzelnen TabPages
       For iCntTabPages As Int32 = 0 To lstTabPages.Count - 1
 
-        Dim plstPolynome As New strct_lstPolynome
-
-        plstPolynome = lstTabPages(iCntTabPages).plstPolynomeADV
+        Dim plstPolynome As strct_lstPolynome = lstTabPages(iCntTabPages).plstPolynomeADV
 
         ' Every tab page must report RecalculateTabPage = 0. The first page that doesn't aborts
         ' the whole collection, and segments from earlier pages are discarded.

@@ -34,11 +34,10 @@ Partial Public Class frm_FGEditor
 
     Private Sub SetRemoveAsteriskInTabPageTitel(sender As Object, e As MyGenericEventArgs)
         Dim tb_TabPage As TabPage = CType(sender, TabPage)
-        Dim bBooleanVar As Boolean = e.bBooleanArg
 
         ' Titles are not marked while the form starts up or while a CSV file is loading.
         If bFormCompletelyLoaded And Not bCurrentlyLoadingFile Then
-            If bBooleanVar Then
+            If e.bBooleanArg Then
                 ' Adds the "*" prefix only once.
                 If tb_TabPage.Text.IndexOf("*") < 0 Then
                     tb_TabPage.Text = "*" & tb_TabPage.Text

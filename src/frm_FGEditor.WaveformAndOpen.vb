@@ -341,14 +341,14 @@ Partial Public Class frm_FGEditor
                                         ' All non-digits are removed, so "TabPage_TabPage12"
                                         ' yields "12". Digits anywhere in the name are joined, and
                                         ' this string is the page number handed to AddTabPage.
-                                        strCurrentTabPageName = System.Text.RegularExpressions.Regex.Replace(strXMLReaderCurrentElementValue, "[^\d]+", String.Empty).ToString()
+                                        strCurrentTabPageName = System.Text.RegularExpressions.Regex.Replace(strXMLReaderCurrentElementValue, "[^\d]+", String.Empty)
                                         AddTabPage(strCurrentTabPageName)
                                     ElseIf (strXMLReaderCurrentElementValue.StartsWith("uc_FGEditor")) Then
                                         'First check whether the added tab page contains already a usercontrol. If yes keep using the existing i.e. add all its values to the control, else perform the following lines for the current read element in xml 
                                         If (lstTabPages.Item(tc_WaveformSegments.TabCount - 1).Name) = strXMLReaderCurrentElementValue Then
                                             lstTabPages.Item(tc_WaveformSegments.TabCount - 1).pbCurrentlyLoadingFile = True
                                             'add all parameters to the control until the end element of the FGEditor control has been reached
-                                            strCurrentUCFGEditorName = System.Text.RegularExpressions.Regex.Replace(strXMLReaderCurrentElementValue, "[^\d]+", String.Empty).ToString()
+                                            strCurrentUCFGEditorName = System.Text.RegularExpressions.Regex.Replace(strXMLReaderCurrentElementValue, "[^\d]+", String.Empty)
                                         End If
                                     ElseIf (strXMLReaderCurrentElementValue.StartsWith("Control")) Then
                                         'extract the control (textbox, combobox, checkbox...) which element should be populated with the element's value e.g. cbo_PAStartingPointDelay etc
@@ -364,29 +364,29 @@ Partial Public Class frm_FGEditor
                                                 Case "chk_ShowDataGridView"
                                                     ' ReadElementContentAsBoolean accepts only the XML
                                                     ' boolean forms true, false, 1 and 0.
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).chk_ShowDataGridView.Checked = .ReadElementContentAsBoolean
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).chk_ShowDataGridView.BackColor = Color.White
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).chk_ShowDataGridView.Checked = .ReadElementContentAsBoolean
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).chk_ShowDataGridView.BackColor = Color.White
                                                 Case "tbo_I_UpperLimit"
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_I_UpperLimit.Text = .ReadElementContentAsString
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_I_UpperLimit.BackColor = Color.White
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_I_UpperLimit.Text = .ReadElementContentAsString
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_I_UpperLimit.BackColor = Color.White
                                                 Case "tbo_I_LowerLimit"
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_I_LowerLimit.Text = .ReadElementContentAsString
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_I_LowerLimit.BackColor = Color.White
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_I_LowerLimit.Text = .ReadElementContentAsString
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_I_LowerLimit.BackColor = Color.White
                                                 Case "tbo_I_Linear", "tbo_I_FlatValue"
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_I_FlatValue.Text = .ReadElementContentAsString
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_I_FlatValue.BackColor = Color.White
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_I_FlatValue.Text = .ReadElementContentAsString
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_I_FlatValue.BackColor = Color.White
                                                 Case "tbo_di_dt"
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_di_dt.Text = .ReadElementContentAsString
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_di_dt.BackColor = Color.White
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_di_dt.Text = .ReadElementContentAsString
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_di_dt.BackColor = Color.White
                                                 Case "tbo_tround"
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_tround.Text = .ReadElementContentAsString
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_tround.BackColor = Color.White
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_tround.Text = .ReadElementContentAsString
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_tround.BackColor = Color.White
                                                 Case "tbo_tFTFB"
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_tFTFB.Text = .ReadElementContentAsString
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).tbo_tFTFB.BackColor = Color.White
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_tFTFB.Text = .ReadElementContentAsString
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).tbo_tFTFB.BackColor = Color.White
                                                 Case "cbo_WaveformSegmentType"
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).cbo_WaveformSegmentType.SelectedIndex = .ReadElementContentAsInt
-                                                    lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).cbo_WaveformSegmentType.BackColor = Color.White
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).cbo_WaveformSegmentType.SelectedIndex = .ReadElementContentAsInt
+                                                    lstTabPages.Item(tc_WaveformSegments.TabCount - 1).cbo_WaveformSegmentType.BackColor = Color.White
 
                                             End Select
                                         Else
@@ -468,7 +468,7 @@ Partial Public Class frm_FGEditor
                                 strCurrentUCFGEditorName = String.Empty
                                 ' Ends the loading state of the last page, which was set when its
                                 ' uc_FGEditor element was matched.
-                                lstTabPages.Item(Convert.ToInt32(tc_WaveformSegments.TabCount - 1)).pbCurrentlyLoadingFile = False
+                                lstTabPages.Item(tc_WaveformSegments.TabCount - 1).pbCurrentlyLoadingFile = False
                             ElseIf strXMLReaderCurrentElementValue.StartsWith("Control") Then
                                 strCurrentSubControlTabPageName = String.Empty
                             End If

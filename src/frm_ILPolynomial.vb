@@ -72,9 +72,7 @@ Public Class frm_ILPolynomial
 
             ' Parses the current text the same way as the verify button, but parse exceptions
             ' reach the caller here.
-            Dim sPolynom As String = InsertCaretAfterX(rtb_Polynimial.Text)
-            Dim tplReturn As Tuple(Of List(Of Double), List(Of Integer)) = ExtractCoefficients(sPolynom)
-            Return tplReturn
+            Return ExtractCoefficients(InsertCaretAfterX(rtb_Polynimial.Text))
 
         End Get
         Set(value As Tuple(Of List(Of Double), List(Of Integer)))
@@ -249,8 +247,7 @@ Public Class frm_ILPolynomial
             chart_Polynomial.Series(0).ChartType = SeriesChartType.FastPoint
             '''' draw the polynominal curve when there is a solution
             If bHasSolution Then
-                Dim sName As String = "Trendline"
-                Dim ssTrendline As New Series(sName)
+                Dim ssTrendline As New Series("Trendline")
                 Dim dX1 As Double = MinValuesInColumn1
                 Dim dY1 As Double = CurveFunction(lstBestCoeffs, dX1)
                 Dim dinkX As Double = 0.1

@@ -139,8 +139,6 @@ Public Class frm_ZGraphResults
     End Sub
     '----------------------------------------------------------------------------------------------------------------------
     Friend Function UnbindDataGridViewFromDataTable(iTabPageNumber As Integer) As Boolean
-        Dim t_dgv As New DataGridView
-
         Dim sTabPageName As String = "TabPage" + iTabPageNumber.ToString
 
         For Each _c As Control In Me.Controls
@@ -512,9 +510,7 @@ Public Class frm_ZGraphResults
 
     Private Sub tc_dgv_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tc_dgv.SelectedIndexChanged
         Dim iSegNr As Integer = tc_dgv.SelectedIndex
-        Dim segmentDGV As New DataGridView
-
-        segmentDGV = Nothing
+        Dim segmentDGV As DataGridView = Nothing
 
         For Each _c As Control In Me.Controls
 
@@ -523,7 +519,7 @@ Public Class frm_ZGraphResults
                     ' The tab is found by its text, "seg_" plus the selected index. When no tab is
                     ' selected, SelectedIndex is -1, "seg_-1" matches nothing, and no box is
                     ' drawn.
-                    If TypeOf _tab Is TabPage AndAlso Convert.ToBoolean(_tab.Text.Contains("seg_" & CStr(iSegNr))) Then
+                    If TypeOf _tab Is TabPage AndAlso _tab.Text.Contains("seg_" & CStr(iSegNr)) Then
                         For Each _obj As Control In _tab.Controls
                             If TypeOf _obj Is DataGridView Then
                                 segmentDGV = _obj

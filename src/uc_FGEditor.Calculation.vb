@@ -146,7 +146,7 @@ Partial Public Class uc_FGEditor
                 Dim puserControl As uc_FGEditor
                 ' Single throws when the neighbouring tab page holds no uc_FGEditor or more than
                 ' one.
-                puserControl = CType(pctlTabControl.TabPages(iNmbOfTab + 1).Controls.OfType(Of uc_FGEditor).Single, uc_FGEditor)
+                puserControl = pctlTabControl.TabPages(iNmbOfTab + 1).Controls.OfType(Of uc_FGEditor).Single
                 If puserControl.pcbo_WaveformSegmentType_SelectedIndex Mod 2 <> 0 Then
                     iNmbOfRounding += 1
                 End If  ' Die anschließende Box ist vom Type runden
@@ -155,7 +155,7 @@ Partial Public Class uc_FGEditor
             'Links von mir?
             If iNmbOfTab > 0 Then
                 Dim puserControl As uc_FGEditor
-                puserControl = CType(pctlTabControl.TabPages(iNmbOfTab - 1).Controls.OfType(Of uc_FGEditor).Single, uc_FGEditor)
+                puserControl = pctlTabControl.TabPages(iNmbOfTab - 1).Controls.OfType(Of uc_FGEditor).Single
                 If puserControl.pcbo_WaveformSegmentType_SelectedIndex Mod 2 <> 0 Then
                     iNmbOfRounding += 1
                 End If  ' Die vorangehende Box ist vom Type runden
@@ -220,8 +220,6 @@ Partial Public Class uc_FGEditor
                 'Determine A to B
                 'Calculate parameter A-C
                 Dim Par_k = Convert.ToDouble(lbl_k_Result.Text)
-                Dim Par_di_dt = Convert.ToDouble(tbo_di_dt.Text)
-                Dim tRound_InSec = (Convert.ToDouble(tbo_tround.Text) / 1000)
                 Dim dI_B As Double
                 ' The first tab starts at the lower limit. Later tabs continue from the previous
                 ' segment's current, so the curve has no jump.
@@ -234,8 +232,6 @@ Partial Public Class uc_FGEditor
                 Dim dU As Double
                 Dim dL As Double
 
-                Dim dP_FromOptGrid As Double
-                dP_FromOptGrid = dR
                 Dim lstdL_FromOptGrid As List(Of clsLentries) = New List(Of clsLentries) 'Defines a list of triple values
 
                 Dim _AI As Double
@@ -265,8 +261,8 @@ Partial Public Class uc_FGEditor
                     End If
 
                     'Determine voltage U
-                    dU = dKpp * dP_FromOptGrid * _AI * dXnStart ^ 2 + (dKpp * dP_FromOptGrid * _BI + dKdd * dL * 2 * Par_k) * dXnStart + _
-                         (dKpp * dP_FromOptGrid * _CI - dKdd * dL * 2 * Par_k * dXnFromPreviousWaveformSegment)
+                    dU = dKpp * dR * _AI * dXnStart ^ 2 + (dKpp * dR * _BI + dKdd * dL * 2 * Par_k) * dXnStart + _
+                         (dKpp * dR * _CI - dKdd * dL * 2 * Par_k * dXnFromPreviousWaveformSegment)
 
                     ' The column order matches InitDataTableForReturnValuesOfThisWaveformSegment:
                     ' step number, time, current, voltage.
@@ -319,9 +315,9 @@ Partial Public Class uc_FGEditor
                         ' adds 2·k·dKdd·L, because dI/du = 2·k·u + 2·k·dt. L is the value of range
                         ' i, the range this piece was cut from.
                         lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dXB, .dXnEnd = dXC, _
-                                                                .da = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).da, _
-                                                                .db = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).db + 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL, _
-                                                                .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc + 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL * dt_ZeitIn_sec})
+                                                                .da = dKpp * dR * lstdIx(lstdIx.Count - 1).da, _
+                                                                .db = dKpp * dR * lstdIx(lstdIx.Count - 1).db + 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL, _
+                                                                .dc = dKpp * dR * lstdIx(lstdIx.Count - 1).dc + 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL * dt_ZeitIn_sec})
 
                         dXB = dXC 'C bedeutet Start von B
                     Next
@@ -373,7 +369,6 @@ Partial Public Class uc_FGEditor
                     dInterval = (dX_End - dXn) / ix   ' x = Zeitspanne/Rounding    x.9876 will be for example 3.1234
                 End If
 
-                Dim Par_k = Convert.ToDouble(lbl_k_Result.Text)
                 Dim Par_di_dt = Convert.ToDouble(tbo_di_dt.Text)
                 Dim Par_B = Convert.ToDouble(lbl_B_Result.Text)
                 Dim dI_B = Convert.ToDouble(tbo_I_LowerLimit.Text)
@@ -381,8 +376,6 @@ Partial Public Class uc_FGEditor
                 Dim dU As Double
                 Dim dL As Double
 
-                Dim dP_FromOptGrid As Double
-                dP_FromOptGrid = dR
                 Dim lstdL_FromOptGrid As List(Of clsLentries) = New List(Of clsLentries) 'Defines a list of triple values
 
                 Dim _AI As Double
@@ -419,7 +412,7 @@ Partial Public Class uc_FGEditor
 
                     ' Resistive share plus inductive share, where dI/dt is the constant slope
                     ' Par_di_dt.
-                    dU = dKpp * dP_FromOptGrid * dI + dKdd * dL * Par_di_dt
+                    dU = dKpp * dR * dI + dKdd * dL * Par_di_dt
 
                     dt_ReturnValues.Rows.Add(New Object() {iStep, dXnStart, dI, dU})
                     'Increase X by the current interval
@@ -455,9 +448,9 @@ Partial Public Class uc_FGEditor
                                                     .db = Par_di_dt, _
                                                     .dc = dYAFromPreviousWaveformSegment + dt_ZeitIn_sec * Par_di_dt})
                         lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dXB, .dXnEnd = dXC, _
-                                                                .da = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).da, _
-                                                                .db = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).db, _
-                                                                .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc + dKdd * lstdL_FromOptGrid(i).dL * Par_di_dt})
+                                                                .da = dKpp * dR * lstdIx(lstdIx.Count - 1).da, _
+                                                                .db = dKpp * dR * lstdIx(lstdIx.Count - 1).db, _
+                                                                .dc = dKpp * dR * lstdIx(lstdIx.Count - 1).dc + dKdd * lstdL_FromOptGrid(i).dL * Par_di_dt})
                         dXB = dXC 'C bedeutet Start von B
                     Next
                 Next
@@ -513,8 +506,6 @@ Partial Public Class uc_FGEditor
                 Dim dU As Double
                 Dim dL As Double
 
-                Dim dP_FromOptGrid As Double
-                dP_FromOptGrid = dR
                 Dim lstdL_FromOptGrid As List(Of clsLentries) = New List(Of clsLentries) 'Defines a list of triple values
 
                 Dim _AI As Double
@@ -544,8 +535,8 @@ Partial Public Class uc_FGEditor
                     End If
 
                     'Determine voltage U
-                    dU = dKpp * dP_FromOptGrid * _AI * dXnStart ^ 2 + (dKpp * dP_FromOptGrid * _BI - dKdd * dL * 2 * Par_k) * dXnStart + _
-                         dKpp * dP_FromOptGrid * _CI + dKdd * dL * 2 * Par_k * dX_End
+                    dU = dKpp * dR * _AI * dXnStart ^ 2 + (dKpp * dR * _BI - dKdd * dL * 2 * Par_k) * dXnStart + _
+                         dKpp * dR * _CI + dKdd * dL * 2 * Par_k * dX_End
 
                     dt_ReturnValues.Rows.Add(New Object() {iStep, dXnStart, dI, dU})
                     'Increase X by the current interval
@@ -582,9 +573,9 @@ Partial Public Class uc_FGEditor
 
                         ' Here b subtracts 2·k·dKdd·L, because dI/du = −2·k·u + 2·k·(tRound − dt)
                         ' falls to zero at the segment end.
-                        lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dXB, .dXnEnd = dXC, .da = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).da, _
-                                                                .db = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).db - 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL, _
-                                                                .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc + 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL * (tRound_InSec - dt_ZeitIn_sec)})
+                        lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dXB, .dXnEnd = dXC, .da = dKpp * dR * lstdIx(lstdIx.Count - 1).da, _
+                                                                .db = dKpp * dR * lstdIx(lstdIx.Count - 1).db - 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL, _
+                                                                .dc = dKpp * dR * lstdIx(lstdIx.Count - 1).dc + 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL * (tRound_InSec - dt_ZeitIn_sec)})
                         dXB = dXC 'C bedeutet Start von B
                     Next
                 Next
@@ -633,8 +624,6 @@ Partial Public Class uc_FGEditor
                 Dim dU As Double
                 Dim dL As Double
 
-                Dim dP_FromOptGrid As Double
-                dP_FromOptGrid = dR
                 Dim lstdL_FromOptGrid As List(Of clsLentries) = New List(Of clsLentries) 'Defines a list of triple values
 
                 Dim _AI As Double
@@ -660,8 +649,8 @@ Partial Public Class uc_FGEditor
                         Call CorrectTableValues(lstdL_FromOptGrid, lstdL_FromOptGrid.Count, dInterval, False)
                     End If
 
-                    dU = dKpp * dP_FromOptGrid * _AI * dXnStart ^ 2 + dKpp * dP_FromOptGrid * _BI * dXnStart + _
-                         dKpp * dP_FromOptGrid * _CI
+                    dU = dKpp * dR * _AI * dXnStart ^ 2 + dKpp * dR * _BI * dXnStart + _
+                         dKpp * dR * _CI
                     dt_ReturnValues.Rows.Add(New Object() {iStep, dXnStart, dI, dU})
 
                     dXnStart = dXnStart + dInterval 'Increase X by the current interval
@@ -695,7 +684,7 @@ Partial Public Class uc_FGEditor
                         lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dXB, .dXnEnd = dXC, _
                                                                 .da = -lstdIx(lstdIx.Count - 1).da, _
                                                                 .db = lstdIx(lstdIx.Count - 1).db, _
-                                                                .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc})
+                                                                .dc = dKpp * dR * lstdIx(lstdIx.Count - 1).dc})
                         dXB = dXC 'C bedeutet Start von B
                     Next
                 Next
@@ -743,8 +732,6 @@ Partial Public Class uc_FGEditor
                 'Determine A to B
                 'Calculate parameter A-C
                 Dim Par_k = Convert.ToDouble(lbl_k_Result.Text)
-                Dim Par_di_dt = Convert.ToDouble(tbo_di_dt.Text)
-                Dim tRound_InSec = (Convert.ToDouble(tbo_tround.Text) / 1000)
 
                 Dim dI As Double
                 Dim dU As Double
@@ -758,8 +745,6 @@ Partial Public Class uc_FGEditor
                     dYA = dYAFromPreviousWaveformSegment
                 End If
 
-                Dim dP_FromOptGrid As Double
-                dP_FromOptGrid = dR
                 Dim lstdL_FromOptGrid As List(Of clsLentries) = New List(Of clsLentries) 'Defines a list of triple values
 
                 Dim _AI As Double
@@ -786,8 +771,8 @@ Partial Public Class uc_FGEditor
                     End If
 
                     'Determine voltage U
-                    dU = dKpp * dP_FromOptGrid * _AI * dXnStart ^ 2 + (dKpp * dP_FromOptGrid * _BI - dKdd * dL * 2 * Par_k) * dXnStart + _
-                      dKpp * dP_FromOptGrid * _CI + dKdd * 2 * Par_k * dL * dXn
+                    dU = dKpp * dR * _AI * dXnStart ^ 2 + (dKpp * dR * _BI - dKdd * dL * 2 * Par_k) * dXnStart + _
+                      dKpp * dR * _CI + dKdd * 2 * Par_k * dL * dXn
 
                     dt_ReturnValues.Rows.Add(New Object() {iStep, dXnStart, dI, dU})
                     'Increase X by the current interval
@@ -822,9 +807,9 @@ Partial Public Class uc_FGEditor
                                                     .dc = dYA - Par_k * dt_ZeitIn_sec ^ 2})
                         ' Here b subtracts 2·k·dKdd·L, because dI/du = −2·k·u − 2·k·dt.
                         lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dXB, .dXnEnd = dXC, _
-                                    .da = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).da, _
-                                    .db = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).db - 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL, _
-                                    .dc = dKpp * dP_FromOptGrid * lstdIx(lstdIx.Count - 1).dc - 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL * dt_ZeitIn_sec})
+                                    .da = dKpp * dR * lstdIx(lstdIx.Count - 1).da, _
+                                    .db = dKpp * dR * lstdIx(lstdIx.Count - 1).db - 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL, _
+                                    .dc = dKpp * dR * lstdIx(lstdIx.Count - 1).dc - 2 * Par_k * dKdd * lstdL_FromOptGrid(i).dL * dt_ZeitIn_sec})
 
                         dXB = dXC 'C bedeutet Start von B
                     Next

@@ -40,7 +40,6 @@ Partial Public Class uc_FGEditor
                 Dim dB As Double = CDbl(tbo_I_UpperLimit.Text)
                 Dim dDIDt As Double = CDbl(tbo_di_dt.Text)
                 Dim dC As Double = CDbl(lbl_B_Result.Text)
-                Dim dMe As Double = dR
                 Dim dIx As Double
                 Dim dUx As Double = 0
                 Dim dAx As Double
@@ -94,7 +93,7 @@ Partial Public Class uc_FGEditor
                         End If
                     End If
 
-                    dAx = ((dKpp * dMe) * dis * dxN ^ 2) + ((dKpp * dMe) * dis_dt * dxN) + (dKpp * dMe * dib)
+                    dAx = ((dKpp * dR) * dis * dxN ^ 2) + ((dKpp * dR) * dis_dt * dxN) + (dKpp * dR * dib)
                     ' Here dI/dx = -dDIDt, so this is Kpp*R*I + Kdd*L*dI/dx, with L taken at the
                     ' sampled current.
                     dUx = dAx - (dKdd * dLx * dDIDt)
@@ -145,9 +144,9 @@ Partial Public Class uc_FGEditor
                         ' in c. This is why the rows are split where L changes.
                         lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dxStart,
                                                                 .dXnEnd = dxEnd2,
-                                                                .da = dKpp * dMe * lstdIx(lstdIx.Count - 1).da,      'a
-                                                                .db = dKpp * dMe * lstdIx(lstdIx.Count - 1).db,      'b
-                                                                .dc = (dKpp * dMe * lstdIx(lstdIx.Count - 1).dc) - (dKdd * lstL(j).dL * dDIDt)}) 'c
+                                                                .da = dKpp * dR * lstdIx(lstdIx.Count - 1).da,      'a
+                                                                .db = dKpp * dR * lstdIx(lstdIx.Count - 1).db,      'b
+                                                                .dc = (dKpp * dR * lstdIx(lstdIx.Count - 1).dc) - (dKdd * lstL(j).dL * dDIDt)}) 'c
 
                         ' Pieces are chained, each starting where the previous ended.
                         dxStart = dxEnd2
@@ -182,10 +181,8 @@ Partial Public Class uc_FGEditor
                 End If
                 Dim dk As Double = CDbl(lbl_k_Result.Text)
                 Dim dB As Double = CDbl(tbo_I_LowerLimit.Text)
-                Dim dDIDt As Double = CDbl(tbo_di_dt.Text)
                 Dim dtRound As Double = CDbl(tbo_tround.Text) * 1 / 1000
 
-                Dim dMe As Double = dR
                 Dim dIx As Double
                 Dim dUx As Double = 0
                 Dim dAx As Double
@@ -226,7 +223,7 @@ Partial Public Class uc_FGEditor
                     End If
 
                     'New calculation  - Anpassung 20250330
-                    dAx = ((dKpp * dMe) * dis * dxN ^ 2) + (((dKpp * dMe) * dis_dt + (dKdd * dLx * 2 * dk)) * dxN) + (dKpp * dMe * dib) - (dKdd * dLx * 2 * dk * dxEnd)
+                    dAx = ((dKpp * dR) * dis * dxN ^ 2) + (((dKpp * dR) * dis_dt + (dKdd * dLx * 2 * dk)) * dxN) + (dKpp * dR * dib) - (dKdd * dLx * 2 * dk * dxEnd)
                     ' The line above equals Kpp*R*I + Kdd*L*dI/dx with dI/dx = 2k*(x - dxEnd). It
                     ' is the rounding form of the linear ramp's -Kdd*L*di/dt term.
                     dUx = dAx
@@ -269,9 +266,9 @@ Partial Public Class uc_FGEditor
                         ' this row's constant L.
                         lstdUx.Add(New strct_lstOfEntries With {.dXnStart = dxStart2,
                                                                 .dXnEnd = dxEnd2,
-                                                                .da = dKpp * dMe * lstdIx(lstdIx.Count - 1).da,       'a
-                                                                .db = dKpp * dMe * lstdIx(lstdIx.Count - 1).db + (2 * dk * dKdd * lstL(j).dL),        'b
-                                                                .dc = (dKpp * dMe * lstdIx(lstdIx.Count - 1).dc) - (2 * dk * dKdd * lstL(j).dL * (dtRound - dTi))}) 'c
+                                                                .da = dKpp * dR * lstdIx(lstdIx.Count - 1).da,       'a
+                                                                .db = dKpp * dR * lstdIx(lstdIx.Count - 1).db + (2 * dk * dKdd * lstL(j).dL),        'b
+                                                                .dc = (dKpp * dR * lstdIx(lstdIx.Count - 1).dc) - (2 * dk * dKdd * lstL(j).dL * (dtRound - dTi))}) 'c
 
                         dxStart2 = dxEnd2
                     Next

@@ -129,7 +129,6 @@ Partial Public Class uc_FGEditor
     Private Sub cbo_WaveformSegementType_SelectedIndexChanged( ByVal sender As System.Object, ByVal e As System.EventArgs ) Handles cbo_WaveformSegmentType.SelectedIndexChanged
         Dim iIndexTabPageCurrent As Integer
         Dim tc As TabControl
-        Dim sTabPage As String
 
         ' Refreshes the derived labels first, because tramp depends on which segment type is
         ' selected.
@@ -253,14 +252,12 @@ Partial Public Class uc_FGEditor
 
 
     Private Sub Calculate_k()
-        Dim s As String
         Dim dtround As Double
         Dim d As Double = 0
         Dim bTryParse As Boolean
 
         If (bCurrentlyLoadingFile = False) Then
-            s = tbo_di_dt.Text
-            bTryParse = Double.TryParse(s, d)
+            bTryParse = Double.TryParse(tbo_di_dt.Text, d)
             bTryParse = bTryParse And Double.TryParse(tbo_tround.Text, dtround)
             If bTryParse Then
                 If dtround <> 0 Then 
@@ -279,14 +276,12 @@ Partial Public Class uc_FGEditor
 
 
     Private Sub Calculate_B()
-        Dim s As String
         Dim dtround As Double
         Dim d As Double = 0
         Dim bTryParse As Boolean
 
         If (bCurrentlyLoadingFile = False) Then
-            s = lbl_k_Result.Text
-            bTryParse = Double.TryParse(s, d)
+            bTryParse = Double.TryParse(lbl_k_Result.Text, d)
             bTryParse = bTryParse And Double.TryParse(tbo_tround.Text, dtround)
             If bTryParse Then
                 If dtround <> 0 Then
@@ -584,7 +579,6 @@ Partial Public Class uc_FGEditor
         Dim dtround As Double = 0.0
         Dim dLower As Double = 0.0
         Dim bTryParse As Boolean
-        Dim s As String
 
 
         ' Index 0 is the "Please select" entry, so no formula applies.
@@ -609,8 +603,7 @@ Partial Public Class uc_FGEditor
             End Select
             If dt_ReturnValues.Rows.count <= 0 Then
                 'An error message is generated if no results are available.
-                s = "There was an error. No values ​​could be calculated."
-                ShowMsg(s, "", , , ShowMessage.ShowMsgDefaultButton.Button3)
+                ShowMsg("There was an error. No values ​​could be calculated.", "", , , ShowMessage.ShowMsgDefaultButton.Button3)
                 GoTo FunctionEnd
             Else
                 ' The last row holds the segment end point: column 1 is Xn and column 2 is Yn. The
@@ -646,19 +639,9 @@ Partial Public Class uc_FGEditor
 
     Private Sub tbo_I_UpperLimit_Leave( ByVal sender As System.Object, ByVal e As System.EventArgs ) Handles tbo_I_UpperLimit.Leave
         Dim tb As TextBox = CType(sender, TextBox)
-        Dim dI_lim As Double
-        Dim di_dt As Double
-        Dim dtLimStart As Double
 
         'This line is necessary because some users like to use a period instead of a comma.
         tb.Text = tb.Text.Replace( ".", "," )
-        ' The other two boxes may still be empty when this one is left first.
-        If Double.TryParse(tbo_di_dt.Text, 0) And Double.TryParse(tbo_I_UpperLimit.Text, 0) And Double.TryParse(tbo_I_LowerLimit.Text, 0) Then
-            di_dt = CDbl(tbo_di_dt.Text)
-            dI_lim = CDbl(tbo_I_UpperLimit.Text) - CDbl(tbo_I_LowerLimit.Text)
-            dtLimStart = dI_lim / di_dt / 1000
-        End If
-
     End Sub
 
 

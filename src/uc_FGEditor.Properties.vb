@@ -375,21 +375,13 @@ Partial Public Class uc_FGEditor
                 pdRecalculateTabPage = 0.0
             End If
 
-            Dim pdUpperLimit As Double = 0.0
-            Dim pdLowerLimit As Double = 0.0
-
-            Double.TryParse(tbo_I_UpperLimit.Text, pdUpperLimit)
-            Double.TryParse(tbo_I_LowerLimit.Text, pdLowerLimit)
-
             ' The segment type is passed as the raw combo index, so the item order set in Load
             ' defines the meaning of each number.
-            Dim lstPolynome As New strct_lstPolynome With {
+            Return New strct_lstPolynome With {
                 .RecalculateTabPage = pdRecalculateTabPage,
                 .iCalculationFormulaWaveformSegmentType = cbo_WaveformSegmentType.SelectedIndex,
                 .lstdIx = lstdIx, .lstdUx = lstdUx
             }
-
-            Return lstPolynome
 
         End Get
     End Property
