@@ -1,5 +1,3 @@
-Imports FGEditor.FGLib
-Imports FGEditor.FGLib.CommonSettings
 Imports System.Globalization
 Imports System.Text
 Imports System.Xml

@@ -1,4 +1,3 @@
-Imports FGEditor.clsResolution
 Imports ShowMessage
 
 Partial Public Class uc_FGEditor

@@ -6,7 +6,6 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Imports System.Data.OleDb
 Imports System.Drawing.Printing
 Imports System.Reflection
-Imports FGEditor.MySharedFunctions
 Imports ShowMessage
 Imports ShowMessage.ShowMessage
 Imports System.Math
