@@ -62,23 +62,24 @@ Partial Public Class frm_FGEditor
         'In this sub we make sure that important values, like Kdd, Kpp, L, R etc.
         'can be set from here in the main form. The value is then passed to the corresponding
         'uc_FGEditor instance.
-        Double.TryParse(tbo_R.Text, TryCast(sender, uc_FGEditor).pdR)
+        Dim uc As uc_FGEditor = TryCast(sender, uc_FGEditor)
+        Double.TryParse(tbo_R.Text, uc.pdR)
         ' The table is passed only when it has more than one row. Otherwise the segment keeps what
         ' it had.
-        If dtL.Rows.Count > 1 Then TryCast(sender, uc_FGEditor).pdt_L = dtL
+        If dtL.Rows.Count > 1 Then uc.pdt_L = dtL
         'Pass the polynomial
         If tplCoefficientsAndExponents IsNot Nothing Then
             If tplCoefficientsAndExponents.Item1.Count > 0 Then
-                TryCast(sender, uc_FGEditor).plstPolynomialCoefficients = tplCoefficientsAndExponents
+                uc.plstPolynomialCoefficients = tplCoefficientsAndExponents
             End If
         End If
-        Double.TryParse(tbo_kdd.Text, TryCast(sender, uc_FGEditor).pdKdd)
-        Double.TryParse(tbo_kpp.Text, TryCast(sender, uc_FGEditor).pdKpp)
-        TryCast(sender, uc_FGEditor).pdStepWidthDependingOnTimeIntervalForSimulationInSeconds = dStepWidthDependingOnTimeIntervalForSimulationInSeconds
-        TryCast(sender, uc_FGEditor).pdMaxIntervalLengthInMilliSeconds = dFGMaxIntervalLengthInMilliSeconds
-        TryCast(sender, uc_FGEditor).pdMaximumPolynomialTimeDurationInSeconds = dMaximumPolynomialTimeDurationInSeconds
+        Double.TryParse(tbo_kdd.Text, uc.pdKdd)
+        Double.TryParse(tbo_kpp.Text, uc.pdKpp)
+        uc.pdStepWidthDependingOnTimeIntervalForSimulationInSeconds = dStepWidthDependingOnTimeIntervalForSimulationInSeconds
+        uc.pdMaxIntervalLengthInMilliSeconds = dFGMaxIntervalLengthInMilliSeconds
+        uc.pdMaximumPolynomialTimeDurationInSeconds = dMaximumPolynomialTimeDurationInSeconds
         ' This must stay last so the calculation sees every value assigned above.
-        TryCast(sender, uc_FGEditor).CalculateThisWaveformSegment()
+        uc.CalculateThisWaveformSegment()
     End Sub
 
     Private Sub tbo_x_Leave(sender As Object, e As EventArgs) Handles tbo_kdd.Leave, tbo_kpp.Leave, tbo_R.Leave, tbo_PCAUmax.Leave, tbo_PCAImax.Leave

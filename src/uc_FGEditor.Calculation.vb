@@ -13,9 +13,6 @@ Partial Public Class uc_FGEditor
         '===========================================================================================
         Dim StrMsgText, StrMsgAddText As String
 
-        Dim ImgIcon As ShowMsgImage
-        Dim BtnStyle As ShowMsgButtons
-        Dim DefaultButton As ShowMsgDefaultButton
         Dim dConvStep As Double
 
         'Prüfung: Darf die Rundungszeit überhaupt frei eingegeben werden?
@@ -49,11 +46,7 @@ Partial Public Class uc_FGEditor
                 StrMsgAddText = "Alternatively, you can deactivate the requirement to stay within the grid." + vbNewLine + _
                     "To do this, please tick [Stay in the grid during the simulation] on [Resolution]." + vbNewLine + _
                     "Please note, however, that this can lead to messy transitions in the curve segments (at least within the simulation)."
-                ImgIcon = ShowMsgImage.mbError
-                BtnStyle = ShowMsgButtons.mbOK
-                DefaultButton = ShowMsgDefaultButton.mbButton1
-
-                Call ShowMessage.ShowMessage.ShowMsg(StrMsgText, StrMsgAddText, ImgIcon, BtnStyle, DefaultButton, "Input value not acceptable, auto corrected", "Microsoft Sans Serif", 8)
+                Call ShowMessage.ShowMessage.ShowMsg(StrMsgText, StrMsgAddText, ShowMsgImage.mbError, ShowMsgButtons.mbOK, ShowMsgDefaultButton.mbButton1, "Input value not acceptable, auto corrected", "Microsoft Sans Serif", 8)
 
                 ' Gives the number of grid steps in the rounding time: milliseconds to seconds,
                 ' then divided by the step width in seconds.
